@@ -1,0 +1,148 @@
+Imports System.Drawing.Color
+Public Class DailyReports
+
+    Private Sub TxtDateTo_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtDateTo.LostFocus
+        Try
+            Dim U As New BSUtility
+            U.CheckForvalidity(TxtDateTo, 1)
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+    Private Sub TxtDateTo_MaskInputRejected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MaskInputRejectedEventArgs) Handles TxtDateTo.MaskInputRejected
+
+    End Sub
+
+    Private Sub TxtDateFrom_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtDateFrom.LostFocus
+        Try
+            Dim U As New BSUtility
+            U.CheckForvalidity(TxtDateFrom, 1)
+        Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
+
+        End Try
+    End Sub
+
+    Private Sub TxtDateFrom_MaskInputRejected(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MaskInputRejectedEventArgs) Handles TxtDateFrom.MaskInputRejected
+
+    End Sub
+
+    Private Sub CmdShow_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdShow.Click
+        Dim Cus_ID As Long
+        ' No selection leaves the text empty, and Val gives 0, which ShowDetails treats as all
+        ' customers. The items are zero-padded IDs such as "007", which Val reads back as 7.
+        Cus_ID = Val(TxtCustomerID.Text)
+        ShowDetails(Cus_ID, TxtDateFrom.Text, TxtDateTo.Text)
+    End Sub
+    Public Sub ShowDetails(ByVal Cus_ID As Long, ByVal FromDate As String, ByVal ToDate As String)
+        Try
+            Dim Data As New Dao
+            Dim Total As Double = 0.0
+            Dim Sql As String
+            ' A Cus_ID of 0 means no customer filter. Both date bounds are inclusive and are
+            ' compared as the text typed into the masked boxes.
+            If Cus_ID = 0 Then
+                Sql = "Select CUSTOMER_TRANSACTION.DATE,Customer.ID,Customer.Name,Customer.Mobile,CUSTOMER_TRANSACTION.REMARKS,CUSTOMER_TRANSACTION.DEBIT" & _
+                    " from Customer Inner Join CUSTOMER_TRANSACTION on CUSTOMER.ID =CUSTOMER_TRANSACTION.CUSTOMER_ID" & _
+                    " Where CUSTOMER_TRANSACTION.date>='" & FromDate & "' and CUSTOMER_TRANSACTION.Date<='" & ToDate & "'" & _
+                    " Order by CUSTOMER_TRANSACTION.DATE ASC"
+            Else
+                Sql = "Select CUSTOMER_TRANSACTION.DATE,Customer.ID,Customer.Name,Customer.Mobile,CUSTOMER_TRANSACTION.REMARKS,CUSTOMER_TRANSACTION.DEBIT" & _
+                    " from Customer Inner Join CUSTOMER_TRANSACTION on CUSTOMER.ID =CUSTOMER_TRANSACTION.CUSTOMER_ID" & _
+                    " Where CUSTOMER_TRANSACTION.CUSTOMER_ID=" & Cus_ID & " and CUSTOMER_TRANSACTION.date>='" & FromDate & "'" & _
+                    " and CUSTOMER_TRANSACTION.Date<='" & ToDate & "' order by CUSTOMER_TRANSACTION.DATE ASC"
+
+            End If
+
+            Dim cmb As DataTable = Data.ExecuteDataTable(Sql)
+            ' Clearing first keeps a repeated Show from adding to the previous results.
+            LstMember.Items.Clear()
+            Dim Sl As Integer = 0
+            If cmb.Rows.Count > 0 Then
+                For Each e As DataRow In cmb.Rows
+                    Sl = Sl + 1
+                    Dim Dates As String = e("Date").ToString()
+                    Dim Name As String = e("Name").ToString()
+                    Dim Mobile As String = e("Mobile").ToString()
+                    Dim Remarks As String = e("Remarks").ToString()
+                    ' Each row shows its amount rounded to two decimals, but Total adds the
+                    ' unrounded value. For example, two rows of 0.004 each show 0.00, yet the
+                    ' total shows 0.01.
+                    Dim Debit As Double = Format(Val(e("Debit").ToString()), "0.00")
+
+                    Total = Total + Val(e("Debit").ToString())
+                    Dim Lv As ListViewItem
+                    Lv = LstMember.Items.Add(Sl)
+                    Lv.SubItems.Add(Dates)
+                    Lv.SubItems.Add(Name)
+                    Lv.SubItems.Add(Mobile)
+                    Lv.SubItems.Add(Remarks)
+                    Lv.SubItems.Add(Format(Debit, "0.00"))
+                Next
+            End If
+            ' The total row is always added, so an empty result still shows a single row with
+            ' 0.00.
+            Dim Lv1 As ListViewItem
+            Lv1 = LstMember.Items.Add(" ")
+            Lv1.BackColor = SkyBlue
+            Lv1.SubItems.Add(" ")
+            Lv1.SubItems.Add("Total")
+            Lv1.SubItems.Add(" ")
+            Lv1.SubItems.Add(" ")
+            Lv1.SubItems.Add(Format(Total, "0.00"))
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
+    End Sub
+
+    Private Sub DailyReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' LoadDate passes its errors on to the caller, while LoadID shows them in a message box.
+        LoadDate()
+        LoadID()
+    End Sub
+    Sub LoadID()
+        Try
+            Dim Data As New Dao
+            Dim sql As String = "Select ID from CUSTOMER order by ID"
+            Dim Cmb As DataTable = Data.ExecuteDataTable(sql)
+            TxtCustomerID.Items.Clear()
+            For Each ea As DataRow In Cmb.Rows
+                ' Format "000" pads IDs to three digits, so 7 becomes "007". Longer IDs are left
+                ' as they are.
+                Dim ID As Integer = ea("ID").ToString()
+                TxtCustomerID.Items.Add(Format(ID, "000"))
+            Next
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
+    End Sub
+
+    Sub LoadDate()
+        ' These values stay in the boxes when there are no transactions.
+        Dim DateFrom As String = "0000/00/00"
+        Dim DateTo As String = "0000/00/00"
+        Dim FirstLoad As Boolean
+        Try
+            Dim Data As New Dao
+            Dim Sql As String = "Select Date from CUSTOMER_TRANSACTION order by date asc"
+            Dim Cmb As DataTable = Data.ExecuteDataTable(Sql)
+            ' The query sorts rows ascending, so the first row is the earliest date and the last
+            ' row is the latest.
+            For Each ea As DataRow In Cmb.Rows
+                If FirstLoad = False Then
+                    DateFrom = ea("Date")
+                    DateTo = ea("Date")
+                    FirstLoad = True
+                Else
+                    DateTo = ea("Date")
+                End If
+            Next
+            TxtDateFrom.Text = DateFrom
+            TxtDateTo.Text = DateTo
+        Catch ex As Exception
+            Throw ex
+        End Try
+    End Sub
+
+End Class
