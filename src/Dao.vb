@@ -51,6 +51,25 @@ Public Class Dao
         End Try
         Return ds
     End Function
+    ''' <summary>
+    ''' Runs sql with its ? placeholders filled from values, in order; returns the rows it selects.
+    ''' </summary>
+    Public Function ExecuteDataTable(ByVal sql As String, ByVal ParamArray values() As Object) As DataTable
+        Dim dt As New DataTable
+        Try
+            OpenConnection()
+            Dim DbCommand = Connection.CreateCommand
+            DbCommand.CommandText = sql
+            For Each value As Object In values
+                DbCommand.Parameters.AddWithValue("?", value)
+            Next
+            Dim da As New OleDbDataAdapter(DbCommand)
+            da.Fill(dt)
+        Finally
+            CloseConnection()
+        End Try
+        Return dt
+    End Function
     Public Function ExecuteDataTable(ByVal sql As String) As DataTable
         Try
             Dim ds As DataSet = ExecuteDataset(sql)
