@@ -28,7 +28,7 @@ Public Class Dao
         End Try
     End Sub
     Public Shared Function GetConnectionString(ByVal StrDB As String) As String
-        Dim strConnectionString As String = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=sa;pwd=YOUR_PASSWORD;Initial Catalog=Obtelio_SMS;Data Source=203.0.113.10"
+        Dim strConnectionString As String = System.Configuration.ConfigurationManager.ConnectionStrings("Obtelio_SMS").ConnectionString
         Return strConnectionString
 
     End Function
