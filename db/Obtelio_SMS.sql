@@ -1,7 +1,7 @@
 -- Obtelio_SMS: the operator's central database (loaded by stubs/database.sh).
 CREATE TABLE users (id serial PRIMARY KEY, user_name text, mobile text, password text, customer_id int, disable int DEFAULT 0);
 CREATE TABLE customer (id serial PRIMARY KEY, name text, address text, phone text, mobile text, persmsrs numeric DEFAULT 0,
-  disable int DEFAULT 0, customer_id int);
+  disable int DEFAULT 0);
 CREATE TABLE customer_transaction (id int PRIMARY KEY, date text, sms_count numeric DEFAULT 0, debit numeric DEFAULT 0,
   credit numeric DEFAULT 0, customer_id int, remarks text);
 CREATE TABLE sms_in (id serial PRIMARY KEY, mobile_number text, sms_message text, received_date timestamp DEFAULT now(),

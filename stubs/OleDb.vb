@@ -146,10 +146,11 @@ Namespace Global.System.Data.OleDb
                 s = Text.RegularExpressions.Regex.Replace(s, Rules(i, 0), Rules(i, 1), Text.RegularExpressions.RegexOptions.IgnoreCase Or Text.RegularExpressions.RegexOptions.Singleline)
             Next
             Dim n As Integer = 0
-            s = Text.RegularExpressions.Regex.Replace(s, "@p(?!\d)", Function(m)
-                                                                          n += 1
-                                                                          Return "@p" & n
-                                                                      End Function)
+            s = Text.RegularExpressions.Regex.Replace(s, "@p(?!\d)",
+                Function(m)
+                    n += 1
+                    Return "@p" & n
+                End Function)
             s = SelectAliases(s)
             Return Text.RegularExpressions.Regex.Replace(s, "\x01(\d+)\x02", Function(m) literals(CInt(m.Groups(1).Value)))
         End Function

@@ -9,7 +9,7 @@ command -v pg_ctlcluster >/dev/null || { apt-get update && DEBIAN_FRONTEND=nonin
 ver=$(ls /usr/lib/postgresql | sort -n | tail -1)
 pg_lsclusters -h | grep -q "^$ver main" || pg_createcluster "$ver" main
 pg_ctlcluster "$ver" main status >/dev/null 2>&1 || pg_ctlcluster "$ver" main start
-psql() { runuser -u postgres -- psql -X -q -v ON_ERROR_STOP=1 "$@"; }
+psql() { PGOPTIONS="$PGOPTIONS -c client_min_messages=warning" runuser -u postgres -- psql -X -q -v ON_ERROR_STOP=1 "$@"; }
 role() {
   psql -tAc "SELECT 1 FROM pg_roles WHERE rolname='$1'" | grep -q 1 || psql -c "CREATE ROLE \"$1\""
   psql -c "ALTER ROLE \"$1\" LOGIN SUPERUSER PASSWORD '$2'"
@@ -25,5 +25,5 @@ CREATE FUNCTION month(timestamp) RETURNS int AS 'SELECT extract(month FROM $1)::
 CREATE FUNCTION len(text) RETURNS int AS 'SELECT length(rtrim($1))' LANGUAGE sql IMMUTABLE;
 CREATE FUNCTION "left"(date, int) RETURNS text AS 'SELECT left(to_char($1, ''YYYY-MM-DD''), $2)' LANGUAGE sql IMMUTABLE;
 SQL
-  PGOPTIONS="-c role=sa" psql -d "$name" -f "$f"
+  PGOPTIONS="-c role=sa" psql -d "$name" < "$f"
 done
