@@ -18,7 +18,7 @@ role sa "$(grep -oP 'pwd=\K[^;"]*' src/App.config)"
 role Admin "$(grep -oP 'Database Password=\K[^;"]*' src/NextDAO.vb)"
 for f in db/*.sql; do
   name=$(basename "$f" .sql)
-  psql -c "DROP DATABASE IF EXISTS \"$name\" WITH (FORCE)" -c "CREATE DATABASE \"$name\" OWNER sa" \
+  psql -c "DROP DATABASE IF EXISTS \"$name\" WITH (FORCE)" -c "CREATE DATABASE \"$name\" OWNER sa TEMPLATE template0 ENCODING 'UTF8' LOCALE 'C'" \
        -c "ALTER DATABASE \"$name\" SET datestyle = 'ISO, MDY'"
   psql -d "$name" <<'SQL'
 CREATE FUNCTION month(timestamp) RETURNS int AS 'SELECT extract(month FROM $1)::int' LANGUAGE sql IMMUTABLE;
