@@ -1,29 +1,28 @@
-''' <summary>
-''' Helpers shared by the tests.
-''' </summary>
+''' <summary>Helpers shared by the tests.</summary>
 Public Module TestSupport
     ''' <summary>
-    ''' Runs action on this thread and answers each message box it opens with answer, as a user would,
-    ''' through a timer that the box's own message loop runs. Returns the boxes' texts in order.
+    ''' Runs action and answers each message box that opens meanwhile, as a user would: it presses the
+    ''' button captioned with the next of answers, or the default button once they are used up.
+    ''' Returns the texts of the message boxes in the order they opened.
     ''' </summary>
-    Public Function AnswerDialogs(ByVal action As Action, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)
-        Dim Texts As New List(Of String)
-        Dim Answerer As New Timer With {.Interval = 50}
-        AddHandler Answerer.Tick,
+    Public Function AnswerDialogs(ByVal action As Action, ParamArray answers() As String) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim tmr As New System.Windows.Forms.Timer With {.Interval = 100}
+        AddHandler tmr.Tick,
             Sub()
-                For Each Box As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If Box.GetType.Name = "MessageBoxForm" AndAlso Box.DialogResult = DialogResult.None Then
-                        Texts.Add(Box.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(Box))
-                        Box.DialogResult = answer
-                    End If
-                Next
+                Dim box As Form = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f.GetType().Name.Contains("MessageBox"))
+                If box Is Nothing Then Exit Sub
+                texts.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                Dim answer As String = If(texts.Count <= answers.Length, answers(texts.Count - 1), Nothing)
+                Dim btn As IButtonControl = If(answer Is Nothing, box.AcceptButton, box.Controls.OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = answer))
+                If btn Is Nothing Then box.Close() Else btn.PerformClick()
             End Sub
-        Answerer.Start()
+        tmr.Start()
         Try
             action()
         Finally
-            Answerer.Dispose()
+            tmr.Dispose()
         End Try
-        Return Texts
+        Return texts
     End Function
 End Module
