@@ -193,6 +193,10 @@ Public Class KeyPerson
         Call ShowList(TxtSearch.Text.ToString)
     End Sub
 
+    Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
+        Call ShowList(TxtSearch.Text.ToString)
+    End Sub
+
     Private Sub LstMember_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LstMember.SelectedIndexChanged
 
     End Sub

@@ -33,6 +33,7 @@ Partial Class Main
         Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
         Me.MemberRegistrationToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem2 = New System.Windows.Forms.ToolStripSeparator()
+        Me.KeyNoticeToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.UserAccountToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripSeparator()
@@ -79,7 +80,7 @@ Partial Class Main
         '
         'settingToolStripMenuItem
         '
-        Me.settingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.toolStripSeparator1, Me.databaseSettingToolStripMenuItem, Me.toolStripSeparator2, Me.keyPersonSettingToolStripMenuItem, Me.ToolStripMenuItem1, Me.MemberRegistrationToolStripMenuItem, Me.ToolStripMenuItem2})
+        Me.settingToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.toolStripSeparator1, Me.databaseSettingToolStripMenuItem, Me.toolStripSeparator2, Me.keyPersonSettingToolStripMenuItem, Me.ToolStripMenuItem1, Me.MemberRegistrationToolStripMenuItem, Me.ToolStripMenuItem2, Me.KeyNoticeToolStripMenuItem})
         Me.settingToolStripMenuItem.Image = CType(resources.GetObject("settingToolStripMenuItem.Image"), System.Drawing.Image)
         Me.settingToolStripMenuItem.Name = "settingToolStripMenuItem"
         Me.settingToolStripMenuItem.Size = New System.Drawing.Size(98, 35)
@@ -125,6 +126,12 @@ Partial Class Main
         '
         Me.ToolStripMenuItem2.Name = "ToolStripMenuItem2"
         Me.ToolStripMenuItem2.Size = New System.Drawing.Size(221, 6)
+        '
+        'KeyNoticeToolStripMenuItem
+        '
+        Me.KeyNoticeToolStripMenuItem.Name = "KeyNoticeToolStripMenuItem"
+        Me.KeyNoticeToolStripMenuItem.Size = New System.Drawing.Size(224, 26)
+        Me.KeyNoticeToolStripMenuItem.Text = "Key Notice"
         '
         'ToolsToolStripMenuItem
         '
@@ -428,5 +435,6 @@ Partial Class Main
     Friend WithEvents SummaryReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ChangePasswordToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents DailyTransactionReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents KeyNoticeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
 End Class

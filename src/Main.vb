@@ -284,7 +284,7 @@ Public Class Main
         Dim BranchID As Integer = 0
         Dim RCode As String = "0"
         Dim ClientID As String = "0"
-        Dim Commands As String = "YBS_INF_MEM_INS_HLP_MST_INC_MRB_PMT_DUE_BAL_LST_DTR_DMR_MSK_RES"
+        Dim Commands As String = "YBS_INF_MEM_INS_HLP_MST_INC_MRB_PMT_DUE_BAL_LST_DTR_DMR_MSK_RES_DKN"
         Dim arrSplit() As String
         Dim m As Integer
         Dim IsFound As Boolean = False
@@ -378,7 +378,7 @@ Public Class Main
 
                         LblMessage.Text = "Message(s) received from: " & Mobile
 
-                        ' The sixteen request codes that get a reply from one of the branches
+                        ' The seventeen request codes that get a reply from one of the branches
                         ' below.
                         arrSplit = Commands.Split("_")
                         If RCode <> "" Then
@@ -402,6 +402,18 @@ Public Class Main
                         End If
                     End If
 
+                    ' A key notice request to this customer's own office gets the active notice, with
+                    ' the balance rule of Transport and CleanMe.
+                    If (RCode = "DMR" Or RCode = "DKN") And CUSTOMER_ID = OfficeCode Then
+                        Dim MesgReply As String = GetReplyKeyNotice(RCode, Mobile)
+                        If MesgReply <> "" And GetCurrentBalance(OfficeCode) > 20 Then
+                            mDao1.ExecuteDataTable("INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES(?,?,0,?,?,?,?,0)", Mobile, Now, MesgReply, Now, OfficeCode, BranchID)
+                        Else
+                            Mobile = ""
+                        End If
+                        mDao1.ExecuteDataTable("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=?", BranchID)
+                        Return Mobile
+                    End If
 
                     ' Every branch below sets PROCESS_STATUS=1 whether or not a reply was queued,
                     ' so a request is answered at most once. Mobile is cleared when nothing was
@@ -814,6 +826,10 @@ EH:
 
     Private Sub MemberRegistrationToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles MemberRegistrationToolStripMenuItem.Click
         Registration.Show()
+    End Sub
+
+    Private Sub KeyNoticeToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles KeyNoticeToolStripMenuItem.Click
+        KeyNotice.Show()
     End Sub
 
     Private Sub UserAccountToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles UserAccountToolStripMenuItem.Click

@@ -39,7 +39,7 @@ Public Class NextDAO
             Connection = New OleDbConnection(ConString)
             OpenConnection()
         Catch ex As Exception
-            CriticalMsg = ex.Message
+            Throw
         End Try
     End Sub
 

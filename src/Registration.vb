@@ -147,6 +147,10 @@ Public Class Registration
         LoadData()
     End Sub
 
+    Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
+        ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+    End Sub
+
     Private Sub CmdMAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMAdd.Click
         If CmdMAdd.Text = "&Add" Then
             TxtMName.Text = ""
