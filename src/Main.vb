@@ -303,9 +303,7 @@ Public Class Main
                     ' "001-BAL-123". That gives office code 1, dash at position 4, RCode "BAL"
                     ' found at 5, and an account starting at 5 + 4 = 9, so "123".
                     StrSpace = Mid(Replace(Rmsg, " ", ""), 4)
-                    ' Without Val, a non-numeric office code throws here. The catch then returns
-                    ' an empty string for the whole call.
-                    OfficeCode = Mid(StrSpace, 1, 3)
+                    OfficeCode = Val(Mid(StrSpace, 1, 3))
                     FindSpace = InStr(StrSpace, "-", vbTextCompare)
                     RCode = "RES"
                     ' Registration layout: nine characters of client ID after the dash, one
@@ -507,10 +505,7 @@ Public Class Main
                             RCode = UCase(Mid(StrSpace, FindSpace + 1, 3))
                             FindSpace = InStr(StrSpace, RCode, vbTextCompare)
                             AccCode = UCase(Mid(StrSpace, FindSpace + 4))
-                            ' A non-numeric account throws on this conversion. The catch returns
-                            ' an empty string before the row is marked, so it stays at
-                            ' PROCESS_STATUS=0.
-                            Dim FindID As Long = AccCode
+                            Dim FindID As Long = Val(AccCode)
                             ' School and Registration store the date as MM/dd/yyyy.
                             NepaliDate = Format(Now, "MM/dd/yyyy")
                             CurrentTime = Format(Now, "hh:mm:ss")
