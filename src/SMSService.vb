@@ -6,6 +6,30 @@ Public Class SMSService
 
     Public Sub ShowData(ByVal StrTab As Integer)
         Try
+            ' Each tab lists the rows of its own top-100 list; the Draft tab keeps to the date picked
+            ' in TxtDate, if any.
+            If StrTab = 1 Then
+                ChSend100_CheckedChanged(Nothing, Nothing)
+            ElseIf StrTab = 2 Then
+                ChReceived100_CheckedChanged(Nothing, Nothing)
+            ElseIf StrTab = 3 And TxtDate.Text = "" Then
+                ChDraft100_CheckedChanged(Nothing, Nothing)
+            ElseIf StrTab = 3 Then
+                Dim ap As New Dao
+                Dim SN As Integer
+                Dim DtDetails As DataTable
+                DtDetails = ap.ExecuteDataTable("Select Top 100 * from SMS_OUT Where Sent_Status=0 and Customer_ID=? and cast(Sent_Date as date)=? order by ID desc", CUSTOMER_ID, TxtDate.Text)
+                LstDraft.Items.Clear()
+                For Each dtRow As DataRow In DtDetails.Rows
+                    SN = SN + 1
+                    Dim lvItem As ListViewItem = LstDraft.Items.Add(dtRow("ID").ToString())
+                    lvItem.SubItems.Add(SN)
+                    lvItem.SubItems.Add(dtRow("Mobile_Number").ToString())
+                    lvItem.SubItems.Add(dtRow("SMS_Message").ToString())
+                    lvItem.SubItems.Add(dtRow("Sent_Date").ToString())
+                    lvItem.SubItems.Add(dtRow("Sent_Status").ToString())
+                Next
+            End If
         Catch ex As Exception
             MsgBox(Err.Description, MsgBoxStyle.Critical)
         End Try
@@ -13,6 +37,14 @@ Public Class SMSService
 
     Public Sub LoadDate()
         Try
+            ' The days on which the customer's queued messages were written, as yyyy/MM/dd.
+            Dim ap As New Dao
+            Dim DtDates As DataTable
+            DtDates = ap.ExecuteDataTable("Select Distinct cast(Sent_Date as date) as SDate from SMS_OUT Where Sent_Status=0 and Customer_ID=? order by SDate desc", CUSTOMER_ID)
+            TxtDate.Items.Clear()
+            For Each dtRow As DataRow In DtDates.Rows
+                TxtDate.Items.Add(Format(dtRow("SDate"), "yyyy/MM/dd"))
+            Next
         Catch
 
         End Try
@@ -20,6 +52,7 @@ Public Class SMSService
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         ' Tab indexes are 0 New, 1 Send, 2 Receive, 3 Draft.
+        If TabControl1.SelectedIndex = 3 Then LoadDate()
         ShowData(TabControl1.SelectedIndex)
     End Sub
 
@@ -203,9 +236,8 @@ Public Class SMSService
             ' Quotes are doubled once, before the loop, so each INSERT reuses the escaped text.
             ' The N'' prefix keeps non-Latin characters in SMS_Message.
             msg = Replace(msg, "'", "''")
-            ' Every entry is inserted whatever its length; only entries of length 10, 4 or 5 go
-            ' through the balance check. An empty entry, as from a trailing comma, is inserted as
-            ' well.
+            ' Only entries of length 10, 4 or 5 are inserted; any other entry, such as the empty one
+            ' a trailing comma leaves, is skipped.
             For Each MobNo As String In arr
                 If Len(MobNo) = 10 Or Len(MobNo) = 4 Or Len(MobNo) = 5 Then
 
@@ -226,11 +258,6 @@ Public Class SMSService
                         ap.ExecuteDataset(sql)
                         i = i + 1
                     End If
-                Else
-                    Dim sql As String
-                    sql = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & Replace(MobNo, "'", "''") & "','" & now_time & "',0,N'" & msg & "','" & Replace(SEND_DATE, "'", "''") & "'," & CUSTOMER_ID & ",0)"
-                    ap.ExecuteDataset(sql)
-                    i = i + 1
                 End If
             Next
             ' The boxes are cleared only after the loop ends. On an exception they keep their text
@@ -293,15 +320,39 @@ Public Class SMSService
     End Sub
 
     Private Sub TxtSendDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSendDelete.Click
-
+        Try
+            If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Dim ap As New Dao
+                ap.ExecuteDataTable("Delete from SMS_OUT Where ID=?", Val(LblScode.Text))
+                ShowData(1)
+            End If
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub CmdReceiveDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReceiveDelete.Click
-
+        Try
+            If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Dim ap As New Dao
+                ap.ExecuteDataTable("Delete from SMS_IN Where ID=?", Val(LblRCode.Text))
+                ShowData(2)
+            End If
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub CmdDraftDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDraftDelete.Click
-
+        Try
+            If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Dim ap As New Dao
+                ap.ExecuteDataTable("Delete from SMS_OUT Where ID=?", Val(LblDCode.Text))
+                ShowData(3)
+            End If
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub LstSend_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstSend.SelectedIndexChanged
@@ -320,7 +371,17 @@ Public Class SMSService
     End Sub
 
     Private Sub CmdRemoveAll_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdRemoveAll.Click
-
+        Try
+            If MsgBox("Are you sure to delete all records?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
+                Dim ap As New Dao
+                For Each lvItem As ListViewItem In LstDraft.Items
+                    ap.ExecuteDataTable("Delete from SMS_OUT Where ID=?", Val(lvItem.Text))
+                Next
+                ShowData(3)
+            End If
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub LstReceive_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstReceive.SelectedIndexChanged
@@ -436,7 +497,14 @@ Public Class SMSService
     End Sub
 
     Private Sub CmdReSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReSend.Click
-
+        Try
+            ' Subitems 2 and 3 are the Mobile and Message columns of the selected draft.
+            Dim objlistitem As ListViewItem = LstDraft.SelectedItems(0)
+            SaveToDb(objlistitem.SubItems(2).Text, objlistitem.SubItems(3).Text)
+            ShowData(3)
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
     End Sub
 
     Private Sub TxtSENDDATE_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSENDDATE.LostFocus
