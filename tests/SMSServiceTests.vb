@@ -93,29 +93,35 @@
         Send(W.TxtMobile.Text, "Hello")
         Assert.AreEqual({"9800000021", "9800000022"}, Queued())
         Assert.AreEqual("2 message(s) sent.", W.LblStatus.Text)
+        IO.File.Delete(FileName)
     End Sub
 
-    <Test> Public Sub GetMobileNumbersSubmitsKeyPersonsAndAppendsAGroup()
+    ''' <summary>Opens Get Mobile Numbers, lists the group (Nothing: the key persons) and returns the window.</summary>
+    Private Function Pick(ByVal Group As String) As AcDetails
+        W.CmdBrowse.PerformClick()
+        Dim Window As AcDetails = Global.SMSNET.My.MyProject.Forms.AcDetails
+        If Group IsNot Nothing Then
+            Window.ChAll.Checked = True
+            Window.TxtGroup.SelectedItem = Group
+        End If
+        Window.CmdShow.PerformClick()
+        Return Window
+    End Function
+
+    <Test> Public Sub GetMobileNumbersSubmitsKeyPersonsAndAppendsGroups()
         Dim mDao As New Dao
         mDao.ExecuteDataTable("Insert into KEYPERSON(SN,Name,Address,Mobile,Customer_ID) values(1,'Ram','Town','9800000031',?),(2,'Hari','Town','9800000032',?)", CustomerID, CustomerID)
         mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(1,'Drivers',?)", CustomerID)
         mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile,Customer_ID) values(1,1,'Sita','Town','9700000033',?)", CustomerID)
+        Assert.AreEqual("0", New NextDAO().ExecuteAsBatch(New List(Of String) From {"Delete from Tbl_Vehicle_MemberInfo",
+            "Insert into Tbl_Vehicle_MemberInfo(Vehicle_No,VnoEng,Mobile,RepEng) values('1','BA 1 KHA 1','9800000034','Gita'),('2','BA 1 KHA 2','01444','Gita')"}).ErrorCode)
         W.TxtMobile.Text = "9800000030"
-        W.CmdBrowse.PerformClick()
-        Dim Pick As AcDetails = Global.SMSNET.My.MyProject.Forms.AcDetails
-        Pick.CmdShow.PerformClick()
-        Pick.CmdSubmit.PerformClick()
+        Pick(Nothing).CmdSubmit.PerformClick()
         Assert.AreEqual("9800000032,9800000031", W.TxtMobile.Text)
-        Assert.IsTrue(Pick.IsDisposed)
-
-        W.CmdBrowse.PerformClick()
-        Pick = Global.SMSNET.My.MyProject.Forms.AcDetails
-        Pick.ChAll.Checked = True
-        Pick.TxtGroup.SelectedItem = "001 Drivers"
-        Pick.CmdShow.PerformClick()
-        Pick.CmdAppend.PerformClick()
-        Assert.AreEqual("9800000032,9800000031,9700000033", W.TxtMobile.Text)
-        Assert.IsTrue(Pick.IsDisposed)
+        Pick("001 Drivers").CmdAppend.PerformClick()
+        Pick("Vehicles").CmdAppend.PerformClick()
+        Assert.AreEqual("9800000032,9800000031,9700000033,9800000034", W.TxtMobile.Text)
+        Assert.IsEmpty(Application.OpenForms.OfType(Of AcDetails)())
     End Sub
 
     <Test> Public Sub EachTabListsItsRowsAndDraftsByDate()
@@ -159,6 +165,6 @@
         Assert.AreEqual({"Are you sure to delete all records?"}, AnswerDialogs(Sub() W.CmdRemoveAll.PerformClick(), "Yes"))
         Assert.IsEmpty(Listed("LstDraft"))
         Assert.AreEqual({"9800000041"}, Queued())
-        Assert.AreEqual("1", New Dao().GetSingleResult("Select count(*) from SMS_OUT Where Customer_ID<>?".Replace("?", CustomerID)))
+        Assert.AreEqual("1", New Dao().GetSingleResult("Select count(*) from SMS_OUT Where Mobile_Number='9800000044'"))
     End Sub
 End Class
