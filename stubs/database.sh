@@ -2,7 +2,8 @@
 # Stand-in for the SQL Server and the School Jet/Access file the program reaches through OleDb (see stubs/OleDb.vb):
 # installs Debian's PostgreSQL if missing, starts it, creates the roles (sa with the password in src/App.config,
 # "Admin" for Jet files with the Jet database password in src/NextDAO.vb) and one database per db/*.sql, named
-# after the file, with the helper functions the T-SQL dialect needs. Re-running recreates the databases.
+# after the file, with the helper functions the T-SQL dialect needs. A database that is there already keeps its
+# data; `database.sh fresh` recreates them all from db/.
 set -e
 cd "$(dirname "$0")/.."
 command -v pg_ctlcluster >/dev/null || { apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y postgresql; }
@@ -18,6 +19,7 @@ role sa "$(grep -oP 'pwd=\K[^;"]*' src/App.config)"
 role Admin "$(grep -oP 'Database Password=\K[^;"]*' src/NextDAO.vb)"
 for f in db/*.sql; do
   name=$(basename "$f" .sql)
+  [ "${1:-}" != fresh ] && psql -tAc "SELECT 1 FROM pg_database WHERE datname='$name'" | grep -q 1 && continue
   psql -c "DROP DATABASE IF EXISTS \"$name\" WITH (FORCE)" -c "CREATE DATABASE \"$name\" OWNER sa TEMPLATE template0 ENCODING 'UTF8' LOCALE 'C'" \
        -c "ALTER DATABASE \"$name\" SET datestyle = 'ISO, MDY'"
   psql -d "$name" <<'SQL'
