@@ -198,6 +198,10 @@ Public Class CustomerInfo
 
     End Sub
 
+    Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
+        ShowDetails(TxtSearch.Text)
+    End Sub
+
     Private Sub TxtMName_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TxtMName.KeyPress
         e.KeyChar = GetValidKeys(e.KeyChar)
     End Sub

@@ -119,9 +119,9 @@ Public Class DailyReports
     End Sub
 
     Sub LoadDate()
-        ' These values stay in the boxes when there are no transactions.
-        Dim DateFrom As String = "0000/00/00"
-        Dim DateTo As String = "0000/00/00"
+        ' Today's date stays in the boxes when there are no transactions.
+        Dim DateFrom As String = Format(Now(), "yyyy/MM/dd")
+        Dim DateTo As String = Format(Now(), "yyyy/MM/dd")
         Dim FirstLoad As Boolean
         Try
             Dim Data As New Dao

@@ -1237,7 +1237,7 @@ Module GlobalSub
             Dim Strsql As String
 
             Dim IsFound As Boolean
-            Strsql = "Select * from Customer Where Customer_ID=" & LngCode
+            Strsql = "Select * from Customer_Transaction Where Customer_ID=" & LngCode
             Dim DTab As DataTable = ObjDao.ExecuteDataTable(Strsql)
             For Each rowr As DataRow In DTab.Rows
                 IsFound = True

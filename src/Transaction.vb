@@ -148,9 +148,9 @@ Public Class Transaction
             Dim SQL3 As String = "Update USERS set Disable=0 Where Customer_ID=" & Val(TxtCustomerID.Text)
             Dim Res3 As DataSet = Adpx.ExecuteDataset(SQL3)
 
-            ' Only the ledger is reloaded; the consumed and balance boxes keep their values until
-            ' the customer is selected again.
-            ShowDetails(CLng(Val(TxtCustomerID.Text)))
+            ' Reloads the consumed and balance boxes with the ledger, so a second recharge bills
+            ' nothing twice.
+            LoadTransaction(CLng(Val(TxtCustomerID.Text)))
             ' The confirmation is queued only when the stored mobile number has exactly 10
             ' characters.
             If Len(CurMobile) = 10 Then
