@@ -25,7 +25,6 @@
         If Environment.GetEnvironmentVariable("FAKETIME") IsNot Nothing Then Return False
         Dim Info As New ProcessStartInfo("faketime", String.Format("-f ""@{0} x0.01"" mono ""{1}"" ""{2}"" --inprocess --noresult --where ""test == {3}.{4}""",
             Clock, Environment.GetCommandLineArgs()(0), GetType(TimerJobsTests).Assembly.Location, GetType(TimerJobsTests).FullName, TestName)) With {.UseShellExecute = False, .RedirectStandardOutput = True}
-        Info.EnvironmentVariables("DONT_FAKE_MONOTONIC") = "1"
         Dim Child As Process = Process.Start(Info)
         Dim Output As String = Child.StandardOutput.ReadToEnd()
         Child.WaitForExit()
