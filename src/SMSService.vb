@@ -319,40 +319,31 @@ Public Class SMSService
 
     End Sub
 
-    Private Sub TxtSendDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSendDelete.Click
+    ''' <summary>
+    ''' Deletes, after asking, the row of the table whose ID the tab's code label holds, and lists the tab again.
+    ''' </summary>
+    Private Sub DeleteRow(ByVal StrTable As String, ByVal StrID As String, ByVal StrTab As Integer)
         Try
             If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 Dim ap As New Dao
-                ap.ExecuteDataTable("Delete from SMS_OUT Where ID=?", Val(LblScode.Text))
-                ShowData(1)
+                ap.ExecuteDataTable("Delete from " & StrTable & " Where ID=?", Val(StrID))
+                ShowData(StrTab)
             End If
         Catch ex As Exception
             MsgBox(Err.Description, MsgBoxStyle.Critical)
         End Try
+    End Sub
+
+    Private Sub TxtSendDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSendDelete.Click
+        DeleteRow("SMS_OUT", LblScode.Text, 1)
     End Sub
 
     Private Sub CmdReceiveDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReceiveDelete.Click
-        Try
-            If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Dim ap As New Dao
-                ap.ExecuteDataTable("Delete from SMS_IN Where ID=?", Val(LblRCode.Text))
-                ShowData(2)
-            End If
-        Catch ex As Exception
-            MsgBox(Err.Description, MsgBoxStyle.Critical)
-        End Try
+        DeleteRow("SMS_IN", LblRCode.Text, 2)
     End Sub
 
     Private Sub CmdDraftDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDraftDelete.Click
-        Try
-            If MsgBox("Are you sure to delete record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Dim ap As New Dao
-                ap.ExecuteDataTable("Delete from SMS_OUT Where ID=?", Val(LblDCode.Text))
-                ShowData(3)
-            End If
-        Catch ex As Exception
-            MsgBox(Err.Description, MsgBoxStyle.Critical)
-        End Try
+        DeleteRow("SMS_OUT", LblDCode.Text, 3)
     End Sub
 
     Private Sub LstSend_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstSend.SelectedIndexChanged
