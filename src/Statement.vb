@@ -47,11 +47,12 @@ Public Class Statement
             varStrSQL = "Select Date from CUSTOMER_TRANSACTION order by date asc"
 
             Dim varDatatable As DataTable = varDao.ExecuteDataTable(varStrSQL)
-            ' The first row supplies the start date and the last row the end date. With one row
-            ' the end stays "0000/00/00"; with no rows both stay so.
+            ' The first row supplies the start date and the last row the end date. With no rows
+            ' both stay "0000/00/00".
             For Each varDataRow As DataRow In varDatatable.Rows
                 If varFirstDate = False Then
                     varDateFrom = varDataRow.Item("Date")
+                    varDateTo = varDataRow.Item("Date")
                     varFirstDate = True
                 Else
                     varDateTo = varDataRow.Item("Date")
