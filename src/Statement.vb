@@ -38,8 +38,8 @@ Public Class Statement
         Dim varDateFrom As String
         Dim varDateTo As String
         Dim varFirstDate As Boolean
-        varDateFrom = "0000/00/00"
-        varDateTo = "0000/00/00"
+        varDateFrom = Format(Now(), "yyyy/MM/dd")
+        varDateTo = Format(Now(), "yyyy/MM/dd")
         Try
             Dim varDao As New Dao
 
@@ -48,7 +48,7 @@ Public Class Statement
 
             Dim varDatatable As DataTable = varDao.ExecuteDataTable(varStrSQL)
             ' The first row supplies the start date and the last row the end date. With no rows
-            ' both stay "0000/00/00".
+            ' both stay today's date.
             For Each varDataRow As DataRow In varDatatable.Rows
                 If varFirstDate = False Then
                     varDateFrom = varDataRow.Item("Date")
