@@ -76,7 +76,9 @@
     <Test> Public Sub NumbersFromATextFileAreSentWithoutTheEmptyLastLine()
         Dim FileName As String = IO.Path.Combine(IO.Path.GetTempPath(), "SMSServiceTests.txt")
         IO.File.WriteAllText(FileName, "9800000021" & vbCrLf & "9800000022" & vbCrLf)
-        ' The open file dialog, answered as a user would: the file's name typed in, then Open.
+        ' The open file dialog, answered as a user would: the file's name typed in, then Open. It starts
+        ' in the user's Desktop folder when the folder it last used is gone, and stops there if that is missing too.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop))
         Dim tmr As New System.Windows.Forms.Timer With {.Interval = 100}
         AddHandler tmr.Tick,
             Sub()
