@@ -96,6 +96,21 @@ Public Class DailyReports
         End Try
     End Sub
 
+    Private Sub CmdExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdExport.Click
+
+        Dim Str1, strHead As String : Str1 = ""
+
+        For Each item As ListViewItem In LstMember.Items
+            Str1 = Str1 & vbNewLine & item.Text & Chr(9) & item.SubItems(1).Text & Chr(9) & item.SubItems(2).Text & Chr(9) & item.SubItems(3).Text & Chr(9) & item.SubItems(4).Text & Chr(9) & item.SubItems(5).Text
+        Next
+
+        strHead = LstMember.Columns(0).Text & Chr(9) & LstMember.Columns(1).Text & Chr(9) & LstMember.Columns(2).Text & Chr(9) & LstMember.Columns(3).Text & Chr(9) & LstMember.Columns(4).Text & Chr(9) & LstMember.Columns(5).Text
+
+        Clipboard.SetText(strHead & Str1)
+        MsgBox("Open Excel and Paste the data.", MsgBoxStyle.Information)
+
+    End Sub
+
     Private Sub DailyReports_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' LoadDate passes its errors on to the caller, while LoadID shows them in a message box.
         LoadDate()

@@ -346,6 +346,42 @@ Public Class SMSService
         DeleteRow("SMS_OUT", LblDCode.Text, 3)
     End Sub
 
+    ''' <summary>
+    ''' Copies the tab's list with its column titles, tab-separated, a message's line breaks kept on one line, and starts Excel to paste it.
+    ''' </summary>
+    Private Sub ExportList(ByVal Lst As ListView)
+        Try
+            Dim StrData As String = ""
+            For a = 0 To Lst.Columns.Count - 1
+                StrData = StrData & IIf(a = 0, "", Chr(9)) & Lst.Columns(a).Text
+            Next
+            For Each lvItem As ListViewItem In Lst.Items
+                StrData = StrData & vbCrLf & lvItem.Text
+                For a = 1 To Lst.Columns.Count - 1
+                    StrData = StrData & Chr(9) & Replace(Replace(lvItem.SubItems(a).Text, vbCrLf, " "), Chr(13), " ")
+                Next
+            Next
+            Clipboard.Clear()
+            Clipboard.SetText(StrData)
+            MsgBox("Press CTRL+V to paste data.", MsgBoxStyle.Information)
+            PasteData()
+        Catch ex As Exception
+            MsgBox(Err.Description, MsgBoxStyle.Critical)
+        End Try
+    End Sub
+
+    Private Sub CmdSendExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSendExport.Click
+        ExportList(LstSend)
+    End Sub
+
+    Private Sub CmdReceiveExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdReceiveExport.Click
+        ExportList(LstReceive)
+    End Sub
+
+    Private Sub CmdDraftExport_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDraftExport.Click
+        ExportList(LstDraft)
+    End Sub
+
     Private Sub LstSend_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LstSend.SelectedIndexChanged
 
     End Sub

@@ -220,6 +220,8 @@
         Window.TxtCustomerID.SelectedItem = Format(Hill, "000")
         Window.CmdShow.PerformClick()
         Assert.AreEqual({"1|2026/01/05|Hillside Cooperative|9800000001|Recharge|100.00", " | |Total| | |100.00"}, Rows(Window))
+        Assert.AreEqual({"Open Excel and Paste the data.", Replace(String.Join(vbNewLine, {"SN|Date|Customer|Mobile|Remarks|Recharge Rs", "1|2026/01/05|Hillside Cooperative|9800000001|Recharge|100.00", " | |Total| | |100.00"}), "|", vbTab)},
+                        {AnswerDialogs(Sub() Window.CmdExport.PerformClick()).Single(), Clipboard.GetText()})
     End Sub
 
     ''' <summary>With no recharges yet both boxes hold today, so leaving one no longer sends the focus to and fro.</summary>

@@ -128,6 +128,7 @@
 
     <Test> Public Sub EachTabListsItsRowsAndDraftsByDate()
         AddMessages()
+        Call New Dao().ExecuteDataTable("Update SMS_OUT set SMS_Message=? Where Mobile_Number='9800000041'", "Notice" & vbCrLf & "Today")
         W.TabControl1.SelectedIndex = 1
         Assert.AreEqual({"9800000041"}, Listed("LstSend"))
         Assert.AreEqual(New Dao().GetSingleResult("Select ID from SMS_OUT Where Mobile_Number='9800000041'"), Lst("LstSend").Items(0).Text)
@@ -138,6 +139,23 @@
         Assert.AreEqual({"2026/01/06", "2026/01/05"}, W.TxtDate.Items)
         W.TxtDate.SelectedItem = "2026/01/05"
         Assert.AreEqual({"9800000042"}, Listed("LstDraft"))
+        ' Each tab's Export to Excel: its list, titles first, pasted into the Excel stand-in (the row's ID and date, new each run, named).
+        Dim Pasted As String = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("STUB_OUT", Pasted)
+        Dim Excel As New List(Of String)
+        For Each Tab As Object() In New Object()() {New Object() {3, "LstDraft", W.CmdDraftExport}, New Object() {1, "LstSend", W.CmdSendExport}, New Object() {2, "LstReceive", W.CmdReceiveExport}}
+            W.TabControl1.SelectedIndex = Tab(0)
+            IO.File.WriteAllText(Pasted, "")
+            Dim Texts As List(Of String) = AnswerDialogs(Sub() CType(Tab(2), Button).PerformClick())
+            Dim Limit As Date = Now.AddSeconds(10)
+            Do Until IO.File.ReadAllText(Pasted) <> "" OrElse Now > Limit
+                Application.DoEvents()
+            Loop
+            Dim Row As ListViewItem = Lst(Tab(1)).Items(0)
+            Excel.Add(String.Join("~", Texts) & "~" & IO.File.ReadAllText(Pasted).Replace(vbCrLf & Row.Text & vbTab, vbCrLf & "ID" & vbTab).Replace(Row.SubItems(4).Text, "DATE").Replace(vbTab, "|").Replace(vbCrLf, "~"))
+        Next
+        IO.File.Delete(Pasted)
+        Assert.AreEqual({"9800000042|Notice|DATE|0", "9800000041|Notice Today|DATE|1", "9800000045|YBS|DATE|0"}.Select(Function(r) "Press CTRL+V to paste data.~Index|SN|Mobile Number|Message|DateTime|Status~ID|1|" & r), Excel)
     End Sub
 
     <Test> Public Sub DeleteRemovesTheClickedRowOnEachTab()
