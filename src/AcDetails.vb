@@ -129,7 +129,6 @@ Public Class AcDetails
                             li.SubItems.Add(Mobile)
                         End If
                     Next
-                    Exit Sub
                 ElseIf StrGroup = "Membership" Then
                     Dim lngTID, lngCatCode As Long
                     ' Both lookups return 0 when no row matches, for example for "<All>" or empty

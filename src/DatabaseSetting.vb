@@ -97,12 +97,12 @@ Public Class DatabaseSetting
 
     Private Sub TxtConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtConnect.Click
         Try
-            Dim ndao As New NextDAO
             StrDatabaseType = TxtStype.Text
             StrDatabase = TxtDatabase.Text
             StrServer = TxtServer.Text
             StrUser = TxtUser.Text
             StrPassword = TxtPassword.Text
+            Dim ndao As New NextDAO
             Dim constr As String = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=" & StrUser & ";pwd=" & StrPassword & ";Initial Catalog=" & StrDatabase & ";Data Source=" & StrServer
             ndao.TestConnection(TxtStype.Text, constr)
             MsgBox("Test connection succeeded.", MsgBoxStyle.Information)

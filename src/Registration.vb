@@ -121,10 +121,10 @@ Public Class Registration
         StrText = Replace(StrText, "'", "''")
         If LCode = 0 Then
             sql = "Select * from Member Where Mobile like '%" & StrText & "%' or Address like '%" & _
-            StrText & "%' or Mobile like '%" & StrText & "%' order by sn Asc"
+            StrText & "%' or MName like '%" & StrText & "%' order by sn Asc"
         Else
             sql = "Select * from Member Where mid=" & LCode & " and (Mobile like '%" & StrText & _
-            "%' or Address like '%" & StrText & "%' or Mobile like '%" & StrText & "%') order by sn Asc"
+            "%' or Address like '%" & StrText & "%' or MName like '%" & StrText & "%') order by sn Asc"
         End If
         tbl = dao.ExecuteDataTable(sql)
         LstMember.Items.Clear()

@@ -100,6 +100,15 @@
         Assert.AreEqual("", Ask(MainForm, "BNK {0}-LST-102", "9800000005"))
         Dim rw As DataRow = New NextDAO().ExecuteDataTable("Select * from SMSService").Rows(0)
         Assert.AreEqual({1, CUSTOMER_ID, 102, "9800000005", "LST", 0}, {rw("SN"), rw("BranchID"), rw("Customer_ID"), rw("Mobile"), rw("Request"), rw("Process_Status")})
+        ' SMS Service > Get Mobile Numbers lists the members (share holders) and counts them.
+        CType(CallPrivate(MainForm, "get_sMSServiceToolStripMenuItem"), ToolStripMenuItem).PerformClick()
+        Global.SMSNET.My.MyProject.Forms.SMSService.CmdBrowse.PerformClick()
+        Dim Window As AcDetails = Global.SMSNET.My.MyProject.Forms.AcDetails
+        Window.ChAll.Checked = True
+        Window.TxtGroup.SelectedItem = "Members"
+        Window.CmdShow.PerformClick()
+        Assert.AreEqual("1 Record(s)", Window.LblCount.Text)
+        IsGetData = False
     End Sub
 
     <Test> Public Sub SchoolRepliesFromResultsAndFees()

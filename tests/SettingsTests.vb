@@ -50,6 +50,11 @@
         Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
         Window.TxtPassword.Text = "wrong"
         Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        ' An office that has not saved a setting yet, none loaded at the start, connects with the values typed in.
+        Call New Dao().ExecuteDataTable("Delete from DATABASE_SETTING")
+        StrServer = Nothing : StrDatabase = Nothing : StrUser = Nothing : StrPassword = Nothing
+        Window.TxtPassword.Text = "SmsNet.sa"
+        Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
     End Sub
 
     <Test> Public Sub KeyPersonsAreAddedSearchedEditedAndDeleted()
@@ -100,6 +105,8 @@
             Window.CmdMDelete.PerformClick()
         Next
         Assert.AreEqual({"Hari KC", "Gita KC"}, Names(Window))
+        Window.TxtSearch.Text = "hari"
+        Assert.AreEqual({"Hari KC"}, Names(Window))
         Window.TxtSearch.Text = "butwal"
         Assert.AreEqual({"Gita KC"}, Names(Window))
         ClickRow(Window, 0)
