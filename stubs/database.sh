@@ -9,7 +9,12 @@ cd "$(dirname "$0")/.."
 command -v pg_ctlcluster >/dev/null || { apt-get update && DEBIAN_FRONTEND=noninteractive apt-get install -y postgresql; }
 ver=$(ls /usr/lib/postgresql | sort -n | tail -1)
 pg_lsclusters -h | grep -q "^$ver main" || pg_createcluster "$ver" main
-pg_ctlcluster "$ver" main status >/dev/null 2>&1 || pg_ctlcluster "$ver" main start
+# A server killed when a session ends can linger a moment as a zombie that pg_ctl still counts as running and
+# whose socket lock blocks a new start: ask pg_lsclusters (it reads the process's command line) and try again.
+for try in $(seq 30); do
+  pg_lsclusters -h | grep -q "^$ver main [0-9]* online" && break
+  pg_ctlcluster "$ver" main start || sleep 1
+done
 psql() { PGOPTIONS="$PGOPTIONS -c client_min_messages=warning" runuser -u postgres -- psql -X -q -v ON_ERROR_STOP=1 "$@"; }
 role() {
   psql -tAc "SELECT 1 FROM pg_roles WHERE rolname='$1'" | grep -q 1 || psql -c "CREATE ROLE \"$1\""
