@@ -137,15 +137,15 @@ Public Class AcDetails
                     lngCatCode = GetCatCode(TxtFilter1.Text.ToString)
                     If lngTID = 0 Then
                         If lngCatCode = 0 Then
-                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "' order by Firm"
+                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "%' order by Firm"
                         Else
-                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "') and TID=" & lngCatCode & " order by Firm"
+                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "%') and TID=" & lngCatCode & " order by Firm"
                         End If
                     Else
                         If lngCatCode = 0 Then
-                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "') and TID=" & lngTID & " order by Firm"
+                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "%') and TID=" & lngTID & " order by Firm"
                         Else
-                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "') and TID=" & lngCatCode & " and TID=" & lngTID & " order by Firm"
+                            StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where (firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "%') and TID=" & lngCatCode & " and TID=" & lngTID & " order by Firm"
                         End If
                     End If
 
@@ -209,10 +209,9 @@ Public Class AcDetails
                     Next
                 Else
                     Dim StrGroup1 As Double
-                    ' Skips the first character and reads the leading number, so "007 Drivers"
-                    ' becomes "07 Drivers" and Val gives 7. Text that does not start with digits
-                    ' after that character gives 0, and the query then lists every member.
-                    StrGroup1 = Val(Mid(TxtGroup.Text, 2))
+                    ' Reads the number before the first space, so "007 Drivers" gives 7. Text that
+                    ' does not start with digits gives 0, and the query then lists every member.
+                    StrGroup1 = Val(Split(TxtGroup.Text, " ")(0))
                     If StrGroup1 = 0 Then
                         StrSql = "Select * from Member Where MName like '%" & StrSearch & "%' order by MName"
                     Else

@@ -111,7 +111,7 @@ Public Class CustomerInfo
             ' The mode is read back from the captions set in CmdAdd_Click and CmdEdit_Click, so
             ' those strings must stay identical.
             If CmdDelete.Text = "Save" Then
-                strSQL = "Insert into CUSTOMER(Name,Address,Phone,Mobile,PERSMSRS,Disable) values('" & StrName & "','" & StrAddress & "','" & StrPhone & "','" & StrMobile & "'," & DblPersms & "," & bytDisabled & ")"
+                strSQL = "Insert into CUSTOMER(Name,Address,Phone,Mobile,PERSMSRS,Disable) values('" & StrName & "','" & StrAddress & "','" & StrPhone & "','" & StrMobile & "'," & Str(DblPersms) & "," & bytDisabled & ")"
 
                 dataAccess.ExecuteDataset(strSQL)
                 ' Reloads with the current search text, so the list keeps its filter after a
@@ -123,7 +123,7 @@ Public Class CustomerInfo
                 LstMember.Enabled = True
 
             ElseIf CmdDelete.Text = "Update" Then
-                strSQL = "Update CUSTOMER set Name='" & StrName & "',Address='" & StrAddress & "',Phone='" & StrPhone & "',Mobile='" & StrMobile & "',PerSMSRs=" & DblPersms & _
+                strSQL = "Update CUSTOMER set Name='" & StrName & "',Address='" & StrAddress & "',Phone='" & StrPhone & "',Mobile='" & StrMobile & "',PerSMSRs=" & Str(DblPersms) & _
                 ",Disable=" & bytDisabled & " Where ID=" & LngMCode
 
                 dataAccess.ExecuteDataset(strSQL)

@@ -82,7 +82,7 @@ Public Class Dao
             Return ds.Tables(0)
         Catch ex As Exception
             GlobalSub.CriticalMsg = ex.Message
-            Return Nothing
+            Throw
         End Try
     End Function
     Public Function FilterString(ByVal strVal) As String
@@ -260,7 +260,7 @@ Public Class Dao
         For Each dr As DataRow In dt.Rows
             sb.Append("<row ")
             For Each c As DataColumn In dt.Columns
-                sb.Append(" " & c.ColumnName & "=""" & Replace(dr(c).ToString, """", "") & """")
+                sb.Append(" " & c.ColumnName & "=""" & System.Security.SecurityElement.Escape(dr(c).ToString) & """")
             Next
             sb.Append(" />")
         Next
@@ -336,7 +336,7 @@ Public Class Dao
         Dim first = True
         For Each item As FieldValue In args
             Dim value As String = item.Value
-            If value.ToUpper.Equals("NULL") Then
+            If value Is Nothing OrElse value.ToUpper.Equals("NULL") Then
 
             Else
 

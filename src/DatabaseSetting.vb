@@ -73,6 +73,7 @@ Public Class DatabaseSetting
                         Dim sql1 As String = "Insert into NetSMS(SERVER_NAME,DATABASE_NAME,USER_NAME,PASSWORD,CUSTOMER_ID,DATABASE_TYPE) values('" & SName & "','" & Dbase & "','" & duser & "','" & pwd & "'," & CUSTOMER_ID & ",'" & DatabaseType & "')"
                         ndao.ExecuteDataset(sql1)
                     Else
+                        ndao.ExecuteDataset("Delete from NetSMS Where Customer_ID=" & CUSTOMER_ID)
                         Dim sql2 As String = "Insert into NetSMS(SERVER_NAME,DATABASE_NAME,USER_NAME,PASSWORD,CUSTOMER_ID,DATABASE_TYPE) values('" & SName & "','" & Dbase & "','" & duser & "','" & pwd & "'," & CUSTOMER_ID & ",'" & DatabaseType & "')"
                         ndao.ExecuteDataset(sql2)
                     End If

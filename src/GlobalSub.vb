@@ -128,7 +128,7 @@ Module GlobalSub
             For Each row As DataRow In DtabLC.Rows
                 StrTYpe = row("Ctype").ToString
                 LngTID = row("TID").ToString
-                LngSN = row("SN").ToString
+                LngSN = row("sno").ToString
                 StrOpTDate = row("tDate")
                 DblOppTotal = row("Total")
             Next
@@ -346,7 +346,7 @@ Module GlobalSub
                 If Val(DblAdv) = 0 Then
                     LngU = 0
                 Else
-                    LngU = LngC
+                    LngU = Val(DblAdv)
                     LngC = 0
                 End If
             End If
@@ -527,7 +527,7 @@ Module GlobalSub
             DBConn.Close()
             DBConn.Dispose()
         Catch ex As Exception
-            End
+            DoesTableExist = False
         End Try
     End Function
 
@@ -536,23 +536,26 @@ Module GlobalSub
         Dim strConnString As String = objDao.Connection.ConnectionString
         Dim DBConn As OleDbConnection = New OleDbConnection(strConnString)
         DBConn.Open()
-        Dim dtTable As DataTable = New DataTable()
-        Dim strSQL As String = "Select TOP 1 * from " & tblName
-        Dim DA As OleDbDataAdapter = New OleDbDataAdapter(strSQL, DBConn)
-        DA.Fill(dtTable)
-        'Get Object of Index
-        Dim idxIndex As Integer = dtTable.Columns.IndexOf(fldName)
-        If idxIndex = -1 Then
-            DoesFieldExist = False
-        Else
-            DoesFieldExist = True
-        End If
-        dtTable.Dispose()
-        DBConn.Close()
-        DBConn.Dispose()
+        Try
+            Dim dtTable As DataTable = New DataTable()
+            Dim strSQL As String = "Select TOP 1 * from " & tblName
+            Dim DA As OleDbDataAdapter = New OleDbDataAdapter(strSQL, DBConn)
+            DA.Fill(dtTable)
+            'Get Object of Index
+            Dim idxIndex As Integer = dtTable.Columns.IndexOf(fldName)
+            If idxIndex = -1 Then
+                DoesFieldExist = False
+            Else
+                DoesFieldExist = True
+            End If
+            dtTable.Dispose()
+        Finally
+            DBConn.Close()
+            DBConn.Dispose()
+        End Try
     End Function
     Public Function GetValidKeys(ByVal StrKey As String) As String
-        If StrKey = """ Then" Then
+        If StrKey = """" Then
             Return ""
         ElseIf StrKey = "[" Or StrKey = "]" Then
             Return ""
@@ -804,7 +807,7 @@ Module GlobalSub
                 Dim IsOK As Boolean
                 For Each row As DataRow In DTab.Rows
                     LngRen = LngRen + 1
-                    StrRepName = IIf(IsNothing(row("RepEng")), "N/A", row("RepEng"))
+                    StrRepName = IIf(IsDBNull(row("RepEng")), "N/A", row("RepEng"))
                     If IsOK = False Then
                         IsOK = True
                         StrRen(LngRen) = Replace(Mid(row("Date"), 3), "÷", ".") & "  Rs. " & Format(row("Total"), "0.00")
@@ -823,7 +826,7 @@ Module GlobalSub
                 Dim TotCount As Long = 0
                 Dim NDate, Strsql As String
                 Dim bl As New BSUtility
-                NDate = "2074÷12÷13"
+                NDate = Replace(bl.GetADToBS(Now), "/", "÷")
                 Strsql = "Select Sum(Member_Fee) as NewVehicle,Sum(Total) as Total,Count(sn) as NC from Tbl_ReceiptMemberAccident Where Date='" & NDate & "' and Total<>0"
                 Dim DtabL1 As DataTable = ObjDao.ExecuteDataTable(Strsql)
                 For Each row As DataRow In DtabL1.Rows
@@ -845,24 +848,24 @@ Module GlobalSub
                     Strsql = "SELECT Tbl_Vehicle_MemberInfo.Vehicle_No,Tbl_Vehicle_MemberInfo.VnoEng,Tbl_Vehicle_MemberInfo.Mobile,Tbl_Vehicle_MemberInfo.RepEng, Tbl_ReceiptMemberAccident.Valid_Till, Tbl_ReceiptMemberAccident.InsDate, Tbl_ReceiptMemberAccident.InsCom,Tbl_ReceiptMemberAccident.BBDate FROM Tbl_Vehicle_MemberInfo INNER JOIN Tbl_ReceiptMemberAccident ON Tbl_Vehicle_MemberInfo.Vehicle_No = Tbl_ReceiptMemberAccident.Vehicle_No WHERE Tbl_Vehicle_MemberInfo.VnoEng='" & SqlText(StrVehicle) & "' ORDER BY Tbl_ReceiptMemberAccident.Valid_Till Desc"
                     Dim DTab As DataTable = ObjDao.ExecuteDataTable(Strsql)
                     For Each row As DataRow In DTab.Rows
-                        StrMBExp = Replace(IIf(IsNothing(row("Valid_Till")), "N/A", row("Valid_Till")), "÷", ".")
-                        StrINSExp = Replace(IIf(IsNothing(row("InsDate")), "N/A", row("InsDate")), "÷", ".")
-                        StrInsComp = IIf(IsNothing(row("InsCom")), "N/A", row("InsCom"))
-                        StrRepName = IIf(IsNothing(row("RepEng")), "N/A", row("RepEng"))
-                        StrMobile1 = IIf(IsNothing(row("Mobile")), "N/A", row("Mobile"))
-                        StrBBExp = Replace(IIf(IsNothing(row("BBDate")), "N/A", row("BBDate")), "÷", ".")
+                        StrMBExp = Replace(IIf(IsDBNull(row("Valid_Till")), "N/A", row("Valid_Till")), "÷", ".")
+                        StrINSExp = Replace(IIf(IsDBNull(row("InsDate")), "N/A", row("InsDate")), "÷", ".")
+                        StrInsComp = IIf(IsDBNull(row("InsCom")), "N/A", row("InsCom"))
+                        StrRepName = IIf(IsDBNull(row("RepEng")), "N/A", row("RepEng"))
+                        StrMobile1 = IIf(IsDBNull(row("Mobile")), "N/A", row("Mobile"))
+                        StrBBExp = Replace(IIf(IsDBNull(row("BBDate")), "N/A", row("BBDate")), "÷", ".")
                         Exit For
                     Next
                 Else
                     Strsql = "SELECT Tbl_Vehicle_MemberInfo.Vehicle_No,Tbl_Vehicle_MemberInfo.VnoEng,Tbl_Vehicle_MemberInfo.Mobile,Tbl_Vehicle_MemberInfo.RepEng, Tbl_ReceiptMemberAccident.Valid_Till, Tbl_ReceiptMemberAccident.InsDate, Tbl_ReceiptMemberAccident.InsCom,Tbl_ReceiptMemberAccident.BBDate FROM Tbl_Vehicle_MemberInfo INNER JOIN Tbl_ReceiptMemberAccident ON Tbl_Vehicle_MemberInfo.Vehicle_No = Tbl_ReceiptMemberAccident.Vehicle_No WHERE Tbl_Vehicle_MemberInfo.VnoEng='" & SqlText(StrVehicle) & "' and Tbl_Vehicle_MemberInfo.Mobile='" & SqlText(StrMobile) & "' ORDER BY Tbl_ReceiptMemberAccident.Valid_Till Desc"
                     Dim DTab As DataTable = ObjDao.ExecuteDataTable(Strsql)
                     For Each row As DataRow In DTab.Rows
-                        StrMBExp = Replace(IIf(IsNothing(row("Valid_Till")), "N/A", row("Valid_Till")), "÷", ".")
-                        StrINSExp = Replace(IIf(IsNothing(row("InsDate")), "N/A", row("InsDate")), "÷", ".")
-                        StrInsComp = IIf(IsNothing(row("InsCom")), "N/A", row("InsCom"))
-                        StrRepName = IIf(IsNothing(row("RepEng")), "N/A", row("RepEng"))
-                        StrMobile1 = IIf(IsNothing(row("Mobile")), "N/A", row("Mobile"))
-                        StrBBExp = Replace(IIf(IsNothing(row("BBDate")), "N/A", row("BBDate")), "÷", ".")
+                        StrMBExp = Replace(IIf(IsDBNull(row("Valid_Till")), "N/A", row("Valid_Till")), "÷", ".")
+                        StrINSExp = Replace(IIf(IsDBNull(row("InsDate")), "N/A", row("InsDate")), "÷", ".")
+                        StrInsComp = IIf(IsDBNull(row("InsCom")), "N/A", row("InsCom"))
+                        StrRepName = IIf(IsDBNull(row("RepEng")), "N/A", row("RepEng"))
+                        StrMobile1 = IIf(IsDBNull(row("Mobile")), "N/A", row("Mobile"))
+                        StrBBExp = Replace(IIf(IsDBNull(row("BBDate")), "N/A", row("BBDate")), "÷", ".")
                         Exit For
                     Next
                 End If
@@ -873,7 +876,7 @@ Module GlobalSub
                     ElseIf UCase(StrComm) = "INS" Then
                         StrSMS = "DEAR " & UCase(StrRepName) & vbCrLf & "VN: " & StrVehicle & vbCrLf & "INS TILL: " & StrINSExp & " (" & StrInsComp & ")"
                     ElseIf UCase(StrComm) = "BBD" Then
-                        StrSMS = "DEAR " & UCase(StrRepName) & vbCrLf & "VN: " & StrVehicle & vbCrLf & "BLUE BOOK TILL: " & vbCrLf & StrMBExp
+                        StrSMS = "DEAR " & UCase(StrRepName) & vbCrLf & "VN: " & StrVehicle & vbCrLf & "BLUE BOOK TILL: " & vbCrLf & StrBBExp
                     ElseIf UCase(StrComm) = "YBS" Or UCase(StrComm) = "INF" Or UCase(StrComm) = "HLP" Then
                         StrSMS = "DEAR " & UCase(StrRepName) & vbCrLf & "VN: " & StrVehicle & vbCrLf & "MEM: " & StrMBExp & vbCrLf & "INS : " & StrINSExp & " (" & StrInsComp & ")" & vbCrLf & "Cell: " & StrMobile1
                     Else
@@ -889,8 +892,8 @@ Module GlobalSub
                                 StrMBExp = "N/A"
                                 StrINSExp = "N/A"
                                 StrInsComp = "N/A"
-                                StrRepName = IIf(IsNothing(row("RepEng")), "N/A", row("RepEng"))
-                                StrMobile1 = IIf(IsNothing(row("Mobile")), "N/A", row("Mobile"))
+                                StrRepName = IIf(IsDBNull(row("RepEng")), "N/A", row("RepEng"))
+                                StrMobile1 = IIf(IsDBNull(row("Mobile")), "N/A", row("Mobile"))
                                 StrBBExp = "N/A"
                                 StrSMS = "DEAR SIR" & vbCrLf & "NAME: " & UCase(StrRepName) & vbCrLf & "VN: " & StrVehicle & vbCrLf & "MEM TILL: " & StrMBExp & vbCrLf & "INS TILL: " & StrINSExp & " (" & StrInsComp & ")" & vbCrLf & "Cell: " & StrMobile1
                             Else
@@ -1075,7 +1078,7 @@ Module GlobalSub
 
                 StrSMS = StrSMS & vbCrLf & "THIS MONTH RS: " & Format((DblActual + DblPur1 + DblYY1), "0.00")
                 'RACount'
-                Dim RToday, RNA As Integer
+                Dim RToday As Integer, RNA As Double
                 RToday = 0
                 RNA = 0
                 Dim StrSQLCount As String = "select COUNT(cid) as RCount from Billings Where status='Billing' and left(tdate,7)='" & StrMonth & "'"
@@ -1601,13 +1604,14 @@ Module GlobalSub
             Dim Str As String = "Select max([Date]) as Date from [Master] Where Code=" & LngCode & " and Status='IntPosting' Order by Date desc"
             Dim DtabI As DataTable = ODao.ExecuteDataTable(Str)
             For Each row As DataRow In DtabI.Rows
-                StrDate = row("Date")
+                StrDate = row("Date").ToString
             Next
             If StrDate = "" Then
                 Dim Str1 As String = "Select  [Date] from [Master] Where Code=" & LngCode & " Order by Date"
                 Dim DtabI1 As DataTable = ODao.ExecuteDataTable(Str1)
                 For Each row As DataRow In DtabI1.Rows
                     StrDate = row("Date")
+                    Exit For
                 Next
             End If
             Return StrDate

@@ -20,6 +20,7 @@ Public Class KeyNotice
         Else
             CmdAdd.Text = "Add"
             CmdDelete.Text = "Delete"
+            CmdDelete.Enabled = False
             ListBox1.Enabled = True
             TxtDetails.Enabled = False
 
@@ -50,8 +51,8 @@ Public Class KeyNotice
     End Sub
 
     Private Sub ListBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.Click
-        LngCode = CInt(Val(Mid(ListBox1.Text.ToString, 1, 4)))
-        TxtDate.Text = Mid(ListBox1.Text.ToString, 6)
+        LngCode = CInt(Val(Split(ListBox1.Text.ToString, " ")(0)))
+        TxtDate.Text = Mid(ListBox1.Text.ToString, InStr(ListBox1.Text.ToString, " ") + 1)
         ShowDetails(LngCode)
         ' Comparing an Integer with Nothing means comparing with 0. A click on an empty area gives
         ' "", Val yields 0, and Edit/Delete stay disabled.
@@ -103,9 +104,9 @@ Public Class KeyNotice
             Dim Details As String
             Title = dtrow("SN").ToString()
             Details = dtrow("tDate").ToString()
-            ' SN is padded to four digits so ListBox1_Click can read it back from the first four
-            ' characters and the date from the sixth on. For example, SN 7 gives "0007 " followed
-            ' by the date.
+            ' SN is padded to four digits and followed by a space, so ListBox1_Click reads it back
+            ' before the space and the date after it. For example, SN 7 gives "0007 " followed by
+            ' the date.
             ListBox1.Items.Add(Format(Title, "0000") & " " & Details)
         Next
     End Sub

@@ -61,13 +61,14 @@ Public Class Main
                     End If
                 End If
                 If StrSoftType = "CleanMe" Then
-                    ' Now as a culture-formatted string. It is used both for the already-sent
-                    ' check and as Sent_Date.
-                    Dim CurrDate As String = Now
-                    ' secTime and the limits are zero-padded 24-hour strings, so plain string
-                    ' comparison orders them as times. When start equals end, the window is that
-                    ' one second. Saturday windows span ten seconds, 11:10:00 to 11:10:10.
-                    If secTime >= chkTime And secTime <= chkEndTime Then
+                    ' Now as yyyy-MM-dd HH:mm:ss, whatever the machine's culture. It is used both
+                    ' for the already-sent check and as Sent_Date.
+                    Dim CurrDate As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
+                    ' secTime and chkTime are zero-padded 24-hour strings, so plain string
+                    ' comparison orders them as times. Every tick from closing time on sends to the
+                    ' key persons not yet sent to today, so a tick that misses the closing second
+                    ' is made up by the next.
+                    If secTime >= chkTime Then
                         '   Send income message
                         Dim bsObj As New BSUtility
                         ' Takes characters 9 and 10 of GetADToBS's result as a number. It goes to
@@ -105,7 +106,7 @@ Public Class Main
                     Dim ID As Integer = 0
                     Dim BranchID As Integer = 0
                     Dim strSQL1 As String
-                    Dim CurrDate As String = Now
+                    Dim CurrDate As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
                     ' Top 1 with ORDER BY sn moves the oldest pending reply, one per tick.
                     Dim strSQL As String = "Select Top 1 SN,BranchID,Mobile,Reply from SMSService Where Reply is not null and Process_Status=0 order by sn Asc"
                     Dim rs As DataTable = mNext.ExecuteDataTable(strSQL)
@@ -193,7 +194,7 @@ Public Class Main
                     Dim control As String = "Select Customer.ID,Customer.NAME,Customer.Mobile,COUNT(Customer_ID) as Cc from Customer Inner Join SMS_OUT on Customer.MOBILE  =sms_out.MOBILE_NUMBER Where left(SMS_MESSAGE,18)='Low Balance Alert!' and CUSTOMER.Disable=0 group by Customer.ID,Customer.NAME,Customer.Mobile"
                     Dim rs As DataTable = mDao.ExecuteDataTable(control)
                     For Each rw As DataRow In rs.Rows
-                        Dim CurrDateTime As String = Now
+                        Dim CurrDateTime As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
                         Dim CustomerID As Integer = rw("ID")
                         Dim StrTo As String = rw("Mobile").ToString
                         Dim StrName As String = rw("Name").ToString
@@ -220,7 +221,7 @@ Public Class Main
                     Dim strControl As String = "Select s.ID,s.name,s.mobile,s.disable,RunningCount=isnull(s.SMSC,0),ConsumedCount=isnull(r.SMSCount,0),DueCount=(isnull(s.SMSC,0)-isnull(r.SMSCount,0)),RunningDue=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS, Recharge=isnull(r.Recharge,0),ConsumedRs=isnull(r.Consumed,0), TotalConsumed=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS+isnull(r.Consumed,0),s.PERSMSRS,BalDue=isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS) From (Select Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,SUM(SMS_OUT.Credit_Consumed) as SMSC,Customer.PERSMSRS  from Customer Inner Join SMS_OUT on Customer.ID=SMS_OUT.Customer_ID Where Cast(SMS_out.Sent_Date as Date)<>'" & CurrDate & "' and left(SMS_MESSAGE,18) <>'Low Balance Alert!' Group by Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,Customer.PERSMSRS) S  Left Join (Select CUSTOMER_ID,SUM(SMS_COUNT) as SMSCount,SUM(DEBIT) as Recharge,SUM(Credit) as Consumed from CUSTOMER_TRANSACTION Group by CUSTOMER_ID) R on s.ID=r.CUSTOMER_ID  Where (isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS))<=500 and s.disable=0 order by s.ID"
                     Dim rs1 As DataTable = mDao.ExecuteDataTable(strControl)
                     For Each rw As DataRow In rs1.Rows
-                        Dim CurrDateTime As String = Now
+                        Dim CurrDateTime As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
                         Dim StrMobile As String = rw("Mobile").ToString
                         ' The value passes through Format, so it is rounded to two decimals before
                         ' use.
@@ -419,8 +420,7 @@ Public Class Main
                     If StrSoftType = "Transport" Then
                         If RCode = "YBS" Or RCode = "INF" Or RCode = "MEM" Or RCode = "INS" Or RCode = "HLP" Or RCode = "MST" Then
                             Dim strSQL1 As String
-                            ' An empty format string gives the general date-and-time form of Now.
-                            NepaliDate = Format(Now, "")
+                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
 
                             Dim MesgReply As String = GetReply(StrSoftType, RCode, AccCode, Mobile, OfficeCode)
                             If MesgReply <> "" Then
@@ -450,7 +450,7 @@ Public Class Main
                         If RCode = "PMT" Or RCode = "DUE" Or RCode = "MRB" Or RCode = "INC" Then
                             Dim strSQL1 As String
 
-                            NepaliDate = Now
+                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
                             Dim MesgReply As String = GetReplyMe(RCode, Val(AccCode), Mobile, OfficeCode)
                             If MesgReply <> "" Then
                                 MesgReply = MesgReply & vbCr & "-" & StrSender
@@ -486,7 +486,7 @@ Public Class Main
                         Dim mNext1 As New NextDAO
                         If RCode = "MST" Or RCode = "BAL" Or RCode = "LST" Or RCode = "DTR" Then
                             Dim strSQL1 As String
-                            NepaliDate = Now
+                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
                             Dim sqlDate As String = Format(Now, "yyyy-MM-dd") & " 00:00:00.000"
                             Dim MesgReply As String = GetReplyCAS(RCode, Val(AccCode), Mobile, OfficeCode)
                             If MesgReply <> "" Then

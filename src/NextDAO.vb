@@ -70,9 +70,9 @@ Public Class NextDAO
         If StrSoftType = "School" Then
             conString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & StrDB & ";Persist Security Info=True;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
         ElseIf StrSoftType = "Registration" Then
-            conString = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=" & StrUser.ToString & ";pwd=" & StrPassword.ToString & ";Initial Catalog=" & StrDatabase.ToString & ";Data Source=" & StrServer.ToString
+            conString = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=" & StrUser.ToString & ";pwd=" & StrPassword.ToString & ";Initial Catalog=" & StrDB & ";Data Source=" & StrServer.ToString
         Else
-            conString = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=" & StrUser.ToString & ";pwd=" & StrPassword.ToString & ";Initial Catalog=" & StrDatabase.ToString & ";Data Source=" & StrServer.ToString
+            conString = "Provider=SQLOLEDB.1;Persist Security Info=False;User ID=" & StrUser.ToString & ";pwd=" & StrPassword.ToString & ";Initial Catalog=" & StrDB & ";Data Source=" & StrServer.ToString
         End If
         Return conString
     End Function
@@ -258,7 +258,7 @@ Public Class NextDAO
         For Each dr As DataRow In dt.Rows
             sb.Append("<row ")
             For Each col As DataColumn In dt.Columns
-                sb.Append(" " & col.ColumnName & "=""" & Replace(dr(col).ToString, """", "") & """")
+                sb.Append(" " & col.ColumnName & "=""" & System.Security.SecurityElement.Escape(dr(col).ToString) & """")
             Next
             sb.Append(" />")
         Next
@@ -330,7 +330,7 @@ Public Class NextDAO
         Dim flag As Boolean = True
         For Each a As FieldValue In args
             Dim val As String = a.Value
-            If val.ToUpper.Equals("NULL") Then
+            If val Is Nothing OrElse val.ToUpper.Equals("NULL") Then
             Else
                 sb.Append(IIf(flag, "", ",") & "[" & a.Name & "]")
                 sb1.Append(IIf(flag, "", ",") & val)

@@ -102,7 +102,7 @@ Public Class Registration
     Private Sub ListBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.Click
         LngcCode = Val(Mid(ListBox1.Text.ToString, 1, 3))
         TxtCategory.Text = Mid(ListBox1.Text.ToString, 5)
-        ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+        ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
         If LngcCode <> 0 Then
             CmdEdit.Enabled = True
             CmdDelete.Enabled = True
@@ -120,8 +120,8 @@ Public Class Registration
         Dim sql As String
         StrText = Replace(StrText, "'", "''")
         If LCode = 0 Then
-            sql = "Select * from Member Where Mobile like '%" & StrText & "%' or Address like '%" & _
-            StrText & "%' or MName like '%" & StrText & "%' order by sn Asc"
+            sql = "Select * from Member Where mid in (Select SN from MemberCAT Where Customer_ID=" & CUSTOMER_ID & ") and (Mobile like '%" & StrText & "%' or Address like '%" & _
+            StrText & "%' or MName like '%" & StrText & "%') order by sn Asc"
         Else
             sql = "Select * from Member Where mid=" & LCode & " and (Mobile like '%" & StrText & _
             "%' or Address like '%" & StrText & "%' or MName like '%" & StrText & "%') order by sn Asc"
@@ -148,7 +148,7 @@ Public Class Registration
     End Sub
 
     Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
-        ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+        ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
     End Sub
 
     Private Sub CmdMAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMAdd.Click
@@ -227,7 +227,7 @@ Public Class Registration
                 strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & ngcode & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & _
                 Replace(TxtMAddress.Text.ToString, "'", "''") & "','" & Replace(TxtMMobile.Text.ToString, "'", "''") & "')"
                 dao.ExecuteDataset(strsql)
-                ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+                ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
                 CmdMAdd.Text = "&Add"
                 CmdMDelete.Text = "&Delete"
                 CmdMDelete.Enabled = False
@@ -242,7 +242,7 @@ Public Class Registration
                 Else
                     strsql = "Update Member set MName='" & Replace(TxtMName.Text.ToString, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "' Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
                     CmdMEdit.Text = "&Edit"
                     CmdMDelete.Text = "&Delete"
                     CmdMAdd.Enabled = True
@@ -259,7 +259,7 @@ Public Class Registration
                 Else
                     strsql = "Delete from Member Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(ListBox1.Text.ToString), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
                     CmdMDelete.Enabled = False
                     CmdMAdd.Enabled = True
                     CmdMEdit.Enabled = False

@@ -191,8 +191,8 @@ Public Class SMSService
 
 
     Private Sub CmdSend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSend.Click
-        ' A 4-character mobile entry with a non-empty message skips every check below, including
-        ' the send-date check, and goes straight to the confirmation.
+        ' A 4-character mobile entry with a non-empty message skips the length and message checks
+        ' below; the send-date check after them applies to every entry.
         If Len(TxtMobile.Text) = 4 And TxtMessage.Text <> "" Then
         Else
             ' The length test is on the whole comma-separated text, not on each number, so
@@ -205,13 +205,12 @@ Public Class SMSService
                     MsgBox("Enter text as message.", MsgBoxStyle.Critical)
                     Exit Sub
                 End If
-
-                ' An unfinished mask leaves blanks between the separators, so IsDate rejects it.
-                If IsDate(TxtSENDDATE.Text) = False Then
-                    MsgBox("Enter Valid sms sending date.", MsgBoxStyle.Critical)
-                    Exit Sub
-                End If
             End If
+        End If
+        ' An unfinished mask leaves blanks between the separators, so IsDate rejects it.
+        If IsDate(TxtSENDDATE.Text) = False Then
+            MsgBox("Enter Valid sms sending date.", MsgBoxStyle.Critical)
+            Exit Sub
         End If
         If MsgBox("Are you sure to send the message on : " & TxtSENDDATE.Text, vbQuestion + vbYesNo) = vbYes Then
             SaveToDb(TxtMobile.Text, TxtMessage.Text)
@@ -227,8 +226,8 @@ Public Class SMSService
             Dim i As Integer = 0
             Dim now_time As String
             ' Now is turned into a string once, so every row from one call gets the same Sent_Date
-            ' text, in the format of the current culture.
-            now_time = Now
+            ' text, as yyyy-MM-dd HH:mm:ss whatever the machine's culture.
+            now_time = Format(Now, "yyyy-MM-dd HH:mm:ss")
             Dim SEND_DATE As String
             ' Turns the masked "yyyy/MM/dd" text into "yyyy-MM-dd 00:00:00.000", so the scheduled
             ' time is always midnight.
@@ -282,23 +281,25 @@ Public Class SMSService
         Dim TestMobile As String = "9800000000"
         Dim IsUnicodeCharacters As Boolean = ContainsUnicodeCharacter(newst)
         If IsUnicodeCharacters = True Then IsUnicode = True
+        ' A message part holds 160 plain characters, or 70 when any character needs Unicode.
+        Dim IntLimit As Integer = IIf(IsUnicode, 70, 160)
         ' The length counts the message, one separator character and StrSender, matching newst
         ' above. For example, a 150-character message with a 9-character StrSender gives 160.
         LblStatus.Text = "Plain: " & Len(TxtMessage.Text) + Len(StrSender) + 1 & "/PDU: " & Len(TxtMessage.Text) + Len(StrSender) + 1 & " Character(s)."
 
         If Len(TxtMessage.Text) = 0 Then
             LblCount.Text = "0 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 160 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit Then
             LblCount.Text = "1 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 320 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit * 2 Then
             LblCount.Text = "2 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 480 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit * 3 Then
             LblCount.Text = "3 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 640 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit * 4 Then
             LblCount.Text = "4 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 800 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit * 5 Then
             LblCount.Text = "5 Message(s) Prepared. [" & StrSender & "]"
-        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= 960 Then
+        ElseIf (Len(TxtMessage.Text) + Len(StrSender) + 1) <= IntLimit * 6 Then
             LblCount.Text = "6 Message(s) Prepared. [" & StrSender & "]"
         Else
             LblCount.Text = "More than 6 Message(s) Prepared. [" & StrSender & "]"
@@ -358,7 +359,7 @@ Public Class SMSService
             For Each lvItem As ListViewItem In Lst.Items
                 StrData = StrData & vbCrLf & lvItem.Text
                 For a = 1 To Lst.Columns.Count - 1
-                    StrData = StrData & Chr(9) & Replace(Replace(lvItem.SubItems(a).Text, vbCrLf, " "), Chr(13), " ")
+                    StrData = StrData & Chr(9) & Replace(Replace(Replace(lvItem.SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
                 Next
             Next
             Clipboard.Clear()
@@ -556,7 +557,7 @@ Public Class SMSService
 
             Dim fileName As String = OpenFileDialog1.FileName
 
-            ' If the file cannot be read, TxtMobile keeps its previous contents and no message is
+            ' If the file cannot be read, TxtMobile keeps its previous contents and the error is
             ' shown.
             Try
                 Dim texts As String = System.IO.File.ReadAllText(fileName)
@@ -567,7 +568,7 @@ Public Class SMSService
                 TxtMobile.Text = Replace(Replace(texts.ToString(), " ", ""), vbCrLf, ",")
 
             Catch ex As Exception
-
+                MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
 
         End If

@@ -171,7 +171,7 @@ Public Class SMSStatement
             Next
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
@@ -216,9 +216,9 @@ Public Class SMSStatement
             For i = 0 To LstMember.Items.Count - 1
                 SB = LstMember.Items(i).SubItems(0).Text
                 For a = 1 To LstMember.Columns.Count - 1
-                    ' CRLF pairs are replaced before lone CRs, so a pair becomes one space rather
-                    ' than two. This keeps a multi-line message on one pasted line.
-                    SB = SB & Chr(9) & Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), Chr(13), " ")
+                    ' CRLF pairs are replaced before lone CRs and LFs, so a pair becomes one space
+                    ' rather than two. This keeps a multi-line message on one pasted line.
+                    SB = SB & Chr(9) & Replace(Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
                 Next
                 ' The flag stops a line break from going before the first row. With no rows, only
                 ' the title and header lines are copied.

@@ -89,6 +89,7 @@ Public Class Summary
             lnew.BackColor = Drawing.Color.Blue
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     Public Function GetPreBalance(ByVal CID As Long) As Double
@@ -100,9 +101,8 @@ Public Class Summary
             Dim dt As DataTable = objDao.ExecuteDataTable(sql)
             For Each dr As DataRow In dt.Rows
 
-                ' When no transactions exist, the sums are NULL and the subtraction of empty
-                ' strings throws, so the Catch returns 0.
-                SMSCount = dr("Dr").ToString() - dr("CR").ToString()
+                ' A NULL sum, as with no transactions or no credits yet, counts as 0.
+                SMSCount = Val(dr("Dr").ToString()) - Val(dr("CR").ToString())
             Next
             Return SMSCount
         Catch ex As Exception

@@ -56,9 +56,9 @@ Public Class Transaction
         Try
             Dim Adp As New Dao
             Dim SMS_Consumed As Long = 0
-            ' Only sent messages with RNO=0 are counted as consumed; a recharge stamps them with
-            ' its transaction ID.
-            Dim SQL As String = "Select Sum(Credit_Consumed) as SMSC From SMS_OUT Where Customer_ID=" & LngID & " and SENT_STATUS=1 and RNO=0"
+            ' Only sent messages with RNO 0 or null are counted as consumed, the ones a recharge
+            ' stamps with its transaction ID.
+            Dim SQL As String = "Select Sum(Credit_Consumed) as SMSC From SMS_OUT Where Customer_ID=" & LngID & " and SENT_STATUS=1 and (RNO is null or RNO=0)"
             Dim Res As DataTable = Adp.ExecuteDataTable(SQL)
             For Each Drow As DataRow In Res.Rows
                 SMS_Consumed = Val(Drow("SMSC").ToString)
@@ -137,7 +137,7 @@ Public Class Transaction
             Dim REMARKS As String = TxtRemarks.Text
             ' The new ID is computed first because the SMS_OUT update stamps it into RNO.
             Dim ID As Integer = ParseInt(Adpx.GetSingleResult("SELECT MAX(ID) FROM Customer_Transaction")) + 1
-            Dim Sql As String = "Insert into Customer_Transaction(ID,Date,SMS_Count,Debit,Credit,Customer_ID,Remarks) Values (" & ID & ",'" & Replace(DateX, "'", "''") & "'," & SMS_CONSUMED & "," & SMS_AMOUNT & "," & SMS_AMOUNT_CONSUMED & "," & Val(TxtCustomerID.Text) & ",'" & Replace(REMARKS, "'", "''") & "')"
+            Dim Sql As String = "Insert into Customer_Transaction(ID,Date,SMS_Count,Debit,Credit,Customer_ID,Remarks) Values (" & ID & ",'" & Replace(DateX, "'", "''") & "'," & Str(SMS_CONSUMED) & "," & Str(SMS_AMOUNT) & "," & Str(SMS_AMOUNT_CONSUMED) & "," & Val(TxtCustomerID.Text) & ",'" & Replace(REMARKS, "'", "''") & "')"
             Dim Res As DataSet = Adpx.ExecuteDataset(Sql)
 
             ' Must run after the insert; once stamped, these messages are no longer counted as
@@ -155,7 +155,7 @@ Public Class Transaction
             ' characters.
             If Len(CurMobile) = 10 Then
                 Dim SMSx As String = "Dear sir/mam" & vbNewLine & " Your account (" & Val(TxtCustomerID.Text) & ") has been recharged with Rs. " & Format(SMS_AMOUNT, "0.00") & vbNewLine & "Remarks: " & TxtRemarks.Text & vbNewLine & "-TELVEVEL, EXAMPLETOWN"
-                Dim NowDate As String = Now()
+                Dim NowDate As String = Format(Now(), "yyyy-MM-dd HH:mm:ss")
                 ' Turns "yyyy/MM/dd" into "yyyy-MM-dd 00:00:00.000", so the message is due from
                 ' the start of today.
                 Dim DATE_TO_SEND As String = Replace(TxtDate.Text, "/", "-") & " 00:00:00.000"

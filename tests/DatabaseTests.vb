@@ -42,4 +42,21 @@
             CleanUp(0)
         End Try
     End Sub
+
+    <Test> Public Sub ADatabaseErrorReachesTheCaller()
+        Try
+            StringAssert.Contains("nosuchtable", Assert.Catch(Sub() Call New Dao().ExecuteDataTable("Select * from NoSuchTable")).Message)
+        Finally
+            CriticalMsg = ""
+        End Try
+    End Sub
+
+    <Test> Public Sub XmlDataKeepsEveryCharacterOfAValue()
+        Dim dt As New DataTable
+        dt.Columns.Add("Name")
+        dt.Rows.Add("Tom & ""Jerry"" <Ltd>")
+        For Each Xml As String In {New Dao().GetXMLData(dt), New NextDAO().GetXMLData(dt)}
+            Assert.AreEqual("Tom & ""Jerry"" <Ltd>", XDocument.Parse(Xml).Root.Element("row").Attribute("Name").Value)
+        Next
+    End Sub
 End Class

@@ -59,6 +59,12 @@
         Assert.AreEqual({"Are you sure to delete user account?"}, AnswerDialogs(Sub() Window.CmdDelete.PerformClick(), "Yes"))
         Assert.AreEqual("", New Dao().GetSingleResult("Select ID from USERS Where ID=" & UserID))
         Assert.That(Window.ListBox1.Items.Cast(Of String)(), Has.None.EndsWith(" clerk"))
+        ' An ID of four digits is read whole.
+        Call New Dao().ExecuteDataTable("Insert into USERS(ID,User_Name,Mobile,Password,Customer_ID,Disable) values(1234,'cashier','9833333333','pw',?,0)", CustomerID)
+        Window.LoadData()
+        Window.ListBox1.SelectedItem = "1234 cashier"
+        CallPrivate(Window, "ListBox1_Click", Window.ListBox1, EventArgs.Empty)
+        Assert.AreEqual({"cashier", "9833333333"}, {Window.TxtUser.Text, Window.TxtMobile.Text})
     End Sub
 
     <Test> Public Sub UserAccountRefusesMissingNameMobilePasswordOrCustomer()
@@ -91,9 +97,16 @@
         Window.TxtPhone.Text = "061-555"
         Window.TxtMMobile.Text = "9833333333"
         Window.Txtpersms.Text = "0.4"
-        Assert.IsEmpty(AnswerDialogs(Sub() Window.CmdDelete.PerformClick()))
+        ' On a machine whose decimal separator is a comma.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Assert.IsEmpty(AnswerDialogs(Sub() Window.CmdDelete.PerformClick()))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
         Dim CustomerID As Integer = New Dao().GetSingleResult("Select MAX(ID) from CUSTOMER")
-        Assert.AreEqual(Format(CustomerID, "0") & "|River School|Riverbank|061-555|9833333333|0.4|Enabled", Rows(Window)(1))
+        Assert.AreEqual(Format(CustomerID, "0") & "|River School|Riverbank|061-555|9833333333|0,4|Enabled", Rows(Window)(1))
         Window.TxtSearch.Text = "river"
         Assert.AreEqual(1, List.Items.Count)
         List.Items(0).Selected = True
@@ -141,20 +154,22 @@
         Dim CustomerID As Integer = AddCustomer("Hillside Cooperative", 0.5, "9844444444")
         AddTransaction(CustomerID, "2026/01/01", 100)
         AddSent(CustomerID, 4)
+        ' One sent with no RNO is billed as well.
+        Call New Dao().ExecuteDataTable("Insert into SMS_OUT(Mobile_Number,SMS_Message,Sent_Status,Customer_ID,RNO,Credit_Consumed) values('9800000009','Hello',1,?,null,1)", CustomerID)
         Call New Dao().ExecuteDataTable("Insert into USERS(User_Name,Mobile,Password,Customer_ID,Disable) values('hill','9844444444','pw',?,1)", CustomerID)
         Dim Window As Transaction = OpenRecharge(CustomerID)
-        Assert.AreEqual({"4", "2.00", "98.00"}, {Window.TxtConsumed.Text, Window.TxtConsumedRS.Text, Window.TxtCurrentBal.Text})
+        Assert.AreEqual({"5", "2.50", "97.50"}, {Window.TxtConsumed.Text, Window.TxtConsumedRS.Text, Window.TxtCurrentBal.Text})
         Assert.AreEqual("Hillside Cooperative, Sample Town, 9844444444", Window.TxtCustomer.Text)
         Assert.IsEmpty(Recharge(Window, "50", "Cash"))
         Dim ID As Integer = New Dao().GetSingleResult("Select MAX(ID) from CUSTOMER_TRANSACTION")
-        Assert.AreEqual(Format(ID, "0") & "|" & Window.TxtDate.Text & "|4|50.00|2.00|48.00|Cash", Rows(Window)(1))
-        Assert.AreEqual("4", New Dao().GetSingleResult("Select Count(*) from SMS_OUT Where RNO=" & ID))
+        Assert.AreEqual(Format(ID, "0") & "|" & Window.TxtDate.Text & "|5|50.00|2.50|47.50|Cash", Rows(Window)(1))
+        Assert.AreEqual("5", New Dao().GetSingleResult("Select Count(*) from SMS_OUT Where RNO=" & ID))
         Assert.AreEqual("0", New Dao().GetSingleResult("Select Disable from USERS Where User_Name='hill'"))
         Assert.AreEqual("9844444444 0 0", New Dao().GetSingleResult("Select Mobile_Number || ' ' || Sent_Status || ' ' || Customer_ID from SMS_OUT Where SMS_Message like '%recharged with Rs. 50.00%Cash%'"))
-        Assert.AreEqual({"0", "0.00", "148.00"}, {Window.TxtConsumed.Text, Window.TxtConsumedRS.Text, Window.TxtCurrentBal.Text})
+        Assert.AreEqual({"0", "0.00", "147.50"}, {Window.TxtConsumed.Text, Window.TxtConsumedRS.Text, Window.TxtCurrentBal.Text})
         Assert.IsEmpty(Recharge(Window, "10", "Again"))
         Assert.AreEqual("0", New Dao().GetSingleResult("Select Credit from CUSTOMER_TRANSACTION Where Remarks='Again'"))
-        Assert.AreEqual("158.00", Window.TxtCurrentBal.Text)
+        Assert.AreEqual("157.50", Window.TxtCurrentBal.Text)
     End Sub
 
     <Test> Public Sub RechargeRefusesMissingCustomerAmountOrRemarks()
@@ -184,7 +199,8 @@
         AddTransaction(River, "2026/01/03", 100)
         AddSent(River, 20)
         AddCustomer("Quiet Office")
-        AddTransaction(0, "2026/01/01", 1000)
+        ' The operator's recharge, no credit recorded yet.
+        Call New Dao().ExecuteDataTable("Insert into CUSTOMER_TRANSACTION(ID,Date,Debit,Credit,Customer_ID,Remarks) values(900,'2026/01/01',1000,null,0,'Recharge')")
         MainForm.SummaryReportsToolStripMenuItem.PerformClick()
         Dim Window As Summary = Global.SMSNET.My.MyProject.Forms.Summary
         Window.CmdShow.PerformClick()
@@ -202,6 +218,9 @@
                                                         Lake & "|Lakeside Transport|9800000001|100.00|10|10.00|90.00",
                                                         " |Current User Status| |1000.00|0|0.00|1000.00",
                                                         " |TOTAL| |1100.00|10|10.00|1090.00"}), "|", vbTab), Clipboard.GetText())
+        ' A list that cannot be filled says why.
+        Call New Dao().ExecuteDataTable("Update CUSTOMER set PERSMSRS=null Where ID=?", Lake)
+        Assert.AreEqual(1, AnswerDialogs(Sub() Window.CmdShow.PerformClick()).Count)
     End Sub
 
     <Test> Public Sub DailyReportsListsRechargesBetweenTwoDates()

@@ -39,7 +39,7 @@
     End Sub
 
     <Test> Public Sub TransportRepliesFromVehiclesAndReceipts()
-        Dim MainForm As Main = LogIn("Transport", "Tbl_Vehicle_MemberInfo,Tbl_ReceiptMemberAccident", {
+        Dim MainForm As Main = LogIn("Transport", "Tbl_Vehicle_MemberInfo,Tbl_ReceiptMemberAccident,MBilling", {
             "Insert into Tbl_Vehicle_MemberInfo(Vehicle_No,VnoEng,Mobile,RepEng) values('बा१ख४','6754NA4KH','9800000002','Ram Bahadur')",
             "Insert into Tbl_ReceiptMemberAccident(Vehicle_No,Date,Valid_Till,InsDate,InsCom,BBDate,Total) values('बा१ख४','2081÷04÷01','2082÷03÷31','2082÷02÷15','Old Insurance','2083÷01÷01',1200)",
             "Insert into Tbl_ReceiptMemberAccident(Vehicle_No,Date,Valid_Till,InsDate,InsCom,BBDate,Total) values('बा१ख४','2082÷04÷01','2083÷03÷32','2083÷02÷15','Sagar Insurance','2084÷01÷01',1500)"})
@@ -50,6 +50,19 @@
                        ({"MST", "DEAR RAM BAHADUR" & vbCrLf & "Payment of VN: 6754NA4KH" & vbCrLf & "82.04.01  Rs. 1500.00" & vbCr & "81.04.01  Rs. 1200.00" & vbCr & vbCr})}
             Assert.AreEqual(c(1) & vbCr & "-TESTOFFICE", Ask(MainForm, "BNK {0}-" & c(0) & "-6754 NA 4 KH", "9800000002"), c(0))
         Next
+        ' A vehicle whose representative has no name.
+        Dim mNext As New NextDAO
+        mNext.ExecuteDataset("Insert into Tbl_Vehicle_MemberInfo(Vehicle_No,VnoEng,Mobile) values('BA2KHA5','1234NA2KH','9800000003')")
+        mNext.ExecuteDataset("Insert into Tbl_ReceiptMemberAccident(Vehicle_No,Date,Valid_Till,Total) values('BA2KHA5','2082÷04÷01','2083÷03÷32',1500)")
+        Dim Reply As String = ""
+        Assert.IsEmpty(AnswerDialogs(Sub() Reply = Ask(MainForm, "BNK {0}-MEM-1234NA2KH", "9800000003")))
+        Assert.AreEqual("DEAR N/A" & vbCrLf & "VN: 1234NA2KH" & vbCrLf & "MEM TILL: 2083.03.32" & vbCr & "-TESTOFFICE", Reply)
+        ' Blue book expiry and today's takings, asked of the reply itself (no request code names them).
+        Assert.AreEqual("DEAR RAM BAHADUR" & vbCrLf & "VN: 6754NA4KH" & vbCrLf & "BLUE BOOK TILL: " & vbCrLf & "2084.01.01", GetReply("Transport", "BBD", "6754NA4KH", "9800000002", CUSTOMER_ID))
+        Dim Today As String = New BSUtility().GetADToBS(Date.Today)
+        mNext.ExecuteDataset("Insert into Tbl_ReceiptMemberAccident(Vehicle_No,Date,Member_Fee,Total) values('BA2KHA5','" & Replace(Today, "/", "÷") & "',100,700)")
+        mNext.ExecuteDataset("Insert into MBilling(tDate,GTotal) values('" & Replace(Today, "/", "÷") & "',40)")
+        StringAssert.IsMatch("Rs. 100.00\r\n.*Rs. 700.00.*\r\n.*Rs. 40.00\r\nDate: " & Today & "\r\n-TESTOFFICE$", GetReply("Transport", "DTR", "", "9800000002", CUSTOMER_ID))
     End Sub
 
     <Test> Public Sub CleanMeRepliesFromBillings()
@@ -58,6 +71,8 @@
         Dim MainForm As Main = LogIn("CleanMe", "CustomerInfo,Billings,Advance,tblFineRate,MinimumSetting,MBilling,ATransaction", {
             "Insert into CustomerInfo(SN,dName,WardNo,Phone,SMS,TID,Ctype,OpFrom,Minimum,cDate,Pause) values(42,'Sita Sharma','3','9800000003',1,1,1,'2079÷01÷01',0,'2079÷01÷01',0)",
             "Insert into CustomerInfo(SN,dName,Phone,SMS,TID,cDate) values(43,'Gopal','9800000009',0,1,'2079÷01÷01')",
+            "Insert into CustomerInfo(SN,dName,Phone,SMS,TID,Ctype) values(9001,'Om Giri','9800000010',1,1,1)",
+            "Insert into Billings(CID,tDate,Status,Opening) values(9001,'2079÷01÷01','Opening',200)",
             "Insert into Billings(CID,tDate,Status,Paid) values(42,'2079÷05÷10','Receipt',300),(42,'2079÷06÷10','Receipt',250)",
             "Insert into Billings(CID,tDate,Status,MiniNum,AdNum,Total) values(42,'2079÷06÷01','Billing',10,2,180),(43,'" & TodayMe & "','Billing',8,0,90)",
             "Insert into Billings(CID,tDate,Status,Paid,Penalty) values(43,'" & TodayMe & "','Receipt',500,20)",
@@ -77,9 +92,12 @@
                                                    "TODAY INC RS: 0.00" & vbCrLf & "OFFLINE INC RS: 0.00" & vbCrLf & "ONLINE INC RS: 0.00" & vbCrLf & "OTHER INC RS: 0.00" & vbCrLf & "PALIKA INC RS: 0.00" & vbCrLf & "NO OF TAP(s): 2" & vbCrLf & "DATE: " & Left(Today, 8) & "00"})}
             Assert.AreEqual(c(2) & vbCr & "-TESTOFFICE", Ask(MainForm, "BNK {0}-" & c(0), c(1)), c(0))
         Next
-        ' FineEltedor: the whole bill gets the 10% fine.
+        ' An unpaid opening balance gets the 10% fine.
+        Assert.AreEqual("Dear Om Giri (A/C: 9001)" & vbCrLf & "Due From: 2079÷01÷01" & vbCrLf & "Bill Rs: 200.00" & vbCrLf & "Penal Rs 20.00" & vbCrLf & "Payable Rs 220.00" & vbCrLf & "On " & Today & vbCr & "-TESTOFFICE",
+                        Ask(MainForm, "BNK {0}-DUE-9001", "9800000010"))
+        ' FineEltedor: as FineFD, the advance part gets 5% off, the rest the 10% fine.
         StrSender = "Eltedor"
-        Assert.AreEqual(String.Format(Due, "18.00", "98.00") & vbCr & "-Eltedor", Ask(MainForm, "BNK {0}-DUE-42", "9800000003"))
+        Assert.AreEqual(String.Format(Due, "3.00", "83.00") & vbCr & "-Eltedor", Ask(MainForm, "BNK {0}-DUE-42", "9800000003"))
     End Sub
 
     <Test> Public Sub CooperativeRepliesFromAccountsAndQueuesLoanRequests()
@@ -96,6 +114,8 @@
                        ({"DTR", "9800000006", "DETAILS:" & vbCrLf & "SHARE: 1000.00 C" & vbCrLf & "DEPOSIT: 3700.00 C" & vbCrLf & "CASH: 6000.00 D"})}
             Assert.AreEqual(c(2) & vbCrLf & "-TESTOFFICE", Ask(MainForm, "BNK {0}-" & c(0), c(1)), c(0))
         Next
+        ' Interest runs from the last interest posting, or with none from the account's first entry.
+        Assert.AreEqual("2082÷02÷01", GetIntFrom(102))
         ' LST: no reply; the request goes to the cooperative's own software through SMSService.
         Assert.AreEqual("", Ask(MainForm, "BNK {0}-LST-102", "9800000005"))
         Dim rw As DataRow = New NextDAO().ExecuteDataTable("Select * from SMSService").Rows(0)

@@ -96,6 +96,22 @@
         Next
     End Sub
 
+    <Test> Public Sub MessageStatementExportKeepsAMessageOnOneLine()
+        ResetProgram()
+        Dim MainForm As Main = LogInCustomer("Transport")
+        Call New Dao().ExecuteDataTable("Insert into SMS_OUT(Mobile_Number,SMS_Message,Sent_Date,Customer_ID,Sent_Status) values('9800000001',?,?,?,1)", "Rice" & vbLf & "Rs 80", #1/5/2024#, CUSTOMER_ID)
+        MainForm.MessageStatementToolStripMenuItem.PerformClick()
+        Dim Window As SMSStatement = Global.SMSNET.My.MyProject.Forms.SMSStatement
+        Window.TxtMonthFrom.Value = #1/1/2024#
+        Window.TxtMonthTo.Value = #1/31/2024#
+        Window.SMS_OUT.Checked = True
+        Window.TxtGroup.Text = "<All>"
+        Window.CmdShow.PerformClick()
+        Assert.AreEqual({"Press CTRL+V to paste data."}, AnswerDialogs(Sub() Window.CmdExport.PerformClick()))
+        StringAssert.EndsWith(vbCrLf & "1" & vbTab & #1/5/2024#.ToString() & vbTab & "9800000001" & vbTab & "Rice Rs 80" & vbTab & "1", Clipboard.GetText())
+        Window.Close()
+    End Sub
+
     <Test> Public Sub HelpShowsTheRequestFormatsAndAboutOpensTheSite()
         ResetProgram()
         Dim MainForm As Main = LogInAdministrator()

@@ -67,10 +67,20 @@
         Assert.AreEqual("2 message(s) sent.", W.LblStatus.Text)
         Assert.AreEqual("", W.TxtMobile.Text)
 
+        ' On a machine whose dates read day first.
+        Dim Culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Assert.AreEqual(1, Send("9800000014", "Hello").Count)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = Culture
+        End Try
+        Assert.AreEqual(Date.Today, New Dao().ExecuteDataTable("Select Sent_Date from SMS_OUT Where Mobile_Number='9800000014'").Rows(0)(0).Date)
+
         Call New Dao().ExecuteDataTable("Update CUSTOMER_TRANSACTION set Debit=20 Where Customer_ID=?", CustomerID)
         Send("9800000013", "Hello")
         Assert.AreEqual("0 message(s) sent.", W.LblStatus.Text)
-        Assert.AreEqual(2, Queued().Length)
+        Assert.AreEqual(3, Queued().Length)
     End Sub
 
     <Test> Public Sub NumbersFromATextFileAreSentWithoutTheEmptyLastLine()
@@ -113,14 +123,14 @@
     <Test> Public Sub GetMobileNumbersSubmitsKeyPersonsAndAppendsGroups()
         Dim mDao As New Dao
         mDao.ExecuteDataTable("Insert into KEYPERSON(SN,Name,Address,Mobile,Customer_ID) values(1,'Ram','Town','9800000031',?),(2,'Hari','Town','9800000032',?)", CustomerID, CustomerID)
-        mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(1,'Drivers',?)", CustomerID)
-        mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile,Customer_ID) values(1,1,'Sita','Town','9700000033',?)", CustomerID)
+        mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(123,'Drivers',?)", CustomerID)
+        mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile,Customer_ID) values(1,123,'Sita','Town','9700000033',?)", CustomerID)
         Assert.AreEqual("0", New NextDAO().ExecuteAsBatch(New List(Of String) From {"Delete from Tbl_Vehicle_MemberInfo",
             "Insert into Tbl_Vehicle_MemberInfo(Vehicle_No,VnoEng,Mobile,RepEng) values('1','BA 1 KHA 1','9800000034','Gita'),('2','BA 1 KHA 2','01444','Gita')"}).ErrorCode)
         W.TxtMobile.Text = "9800000030"
         Pick(Nothing).CmdSubmit.PerformClick()
         Assert.AreEqual("9800000032,9800000031", W.TxtMobile.Text)
-        Pick("001 Drivers").CmdAppend.PerformClick()
+        Pick("123 Drivers").CmdAppend.PerformClick()
         Pick("Vehicles").CmdAppend.PerformClick()
         Assert.AreEqual("9800000032,9800000031,9700000033,9800000034", W.TxtMobile.Text)
         Assert.IsEmpty(Application.OpenForms.OfType(Of AcDetails)())
@@ -128,7 +138,7 @@
 
     <Test> Public Sub EachTabListsItsRowsAndDraftsByDate()
         AddMessages()
-        Call New Dao().ExecuteDataTable("Update SMS_OUT set SMS_Message=? Where Mobile_Number='9800000041'", "Notice" & vbCrLf & "Today")
+        Call New Dao().ExecuteDataTable("Update SMS_OUT set SMS_Message=? Where Mobile_Number='9800000041'", "Notice" & vbCrLf & "Today" & vbLf & "Now")
         W.TabControl1.SelectedIndex = 1
         Assert.AreEqual({"9800000041"}, Listed("LstSend"))
         Assert.AreEqual(New Dao().GetSingleResult("Select ID from SMS_OUT Where Mobile_Number='9800000041'"), Lst("LstSend").Items(0).Text)
@@ -155,7 +165,7 @@
             Excel.Add(String.Join("~", Texts) & "~" & IO.File.ReadAllText(Pasted).Replace(vbCrLf & Row.Text & vbTab, vbCrLf & "ID" & vbTab).Replace(Row.SubItems(4).Text, "DATE").Replace(vbTab, "|").Replace(vbCrLf, "~"))
         Next
         IO.File.Delete(Pasted)
-        Assert.AreEqual({"9800000042|Notice|DATE|0", "9800000041|Notice Today|DATE|1", "9800000045|YBS|DATE|0"}.Select(Function(r) "Press CTRL+V to paste data.~Index|SN|Mobile Number|Message|DateTime|Status~ID|1|" & r), Excel)
+        Assert.AreEqual({"9800000042|Notice|DATE|0", "9800000041|Notice Today Now|DATE|1", "9800000045|YBS|DATE|0"}.Select(Function(r) "Press CTRL+V to paste data.~Index|SN|Mobile Number|Message|DateTime|Status~ID|1|" & r), Excel)
     End Sub
 
     <Test> Public Sub DeleteRemovesTheClickedRowOnEachTab()

@@ -39,15 +39,20 @@
         Assert.AreEqual(1, Rows.Rows.Count)
         Assert.AreEqual("NEW SENDER", Rows.Rows(0)("Send_By"))
         Assert.AreEqual("NEW SENDER", StrSender)
-        ' Created by the first save, one row added by each.
+        ' Created by the first save; each save leaves the office's one row.
         Dim NetSMS As DataTable = New NextDAO().ExecuteDataTable("Select Database_Name,User_Name,Customer_ID,Database_Type from NetSMS")
-        Assert.AreEqual(2, NetSMS.Rows.Count)
-        Assert.AreEqual({"Transport", "sa", CUSTOMER_ID.ToString, "Transport"}, NetSMS.Rows(1).ItemArray.Select(Function(v) v.ToString).ToArray())
+        Assert.AreEqual(1, NetSMS.Rows.Count)
+        Assert.AreEqual({"Transport", "sa", CUSTOMER_ID.ToString, "Transport"}, NetSMS.Rows(0).ItemArray.Select(Function(v) v.ToString).ToArray())
     End Sub
 
     <Test> Public Sub TestConnectionSucceedsOnlyWithTheRightPassword()
         Dim Window As DatabaseSetting = OpenFromSettings(Of DatabaseSetting)("databaseSettingToolStripMenuItem")
         Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        ' A database name tried and refused leaves the office on the database it saved.
+        Window.TxtDatabase.Text = "Nowhere"
+        Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        Assert.DoesNotThrow(Sub() Call New NextDAO().ExecuteDataTable("Select * from Tbl_Vehicle_MemberInfo"))
+        Window.TxtDatabase.Text = "Transport"
         Window.TxtPassword.Text = "wrong"
         Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
         ' An office that has not saved a setting yet, none loaded at the start, connects with the values typed in.
@@ -126,6 +131,20 @@
         Assert.IsEmpty(New Dao().ExecuteDataTable("Select * from MemberCAT").Rows)
     End Sub
 
+    <Test> Public Sub MembersAreListedFromTheOfficesOwnGroups()
+        Dim mDao As New Dao
+        mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(1,'2024 Batch',?),(2,'Others',?)", CUSTOMER_ID, CUSTOMER_ID + 1)
+        mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile) values(1,1,'Hari KC','Pokhara','9800000044'),(2,2,'Ram Rai','Pokhara','9800000045')")
+        Dim Window As Registration = OpenFromSettings(Of Registration)("MemberRegistrationToolStripMenuItem")
+        ' No group picked: the search keeps to the office's groups.
+        Window.TxtSearch.Text = "pokhara"
+        Assert.AreEqual({"Hari KC"}, Names(Window))
+        ' A group whose name starts with digits.
+        Window.ListBox1.SelectedIndex = 0
+        CallPrivate(Window, "ListBox1_Click", Window.ListBox1, EventArgs.Empty)
+        Assert.AreEqual({"Hari KC"}, Names(Window))
+    End Sub
+
     <Test> Public Sub KeyNoticesAreAddedDatedTodayEditedAndDeleted()
         Dim Window As KeyNotice = OpenFromSettings(Of KeyNotice)("KeyNoticeToolStripMenuItem")
         Dim Today As String = New BSUtility().GetADToBS(Date.Today)
@@ -147,6 +166,12 @@
         CallPrivate(Window, "ListBox1_Click", Window.ListBox1, EventArgs.Empty)
         Assert.AreEqual({"Are you sure to delete record?"}, AnswerDialogs(Sub() Window.CmdDelete.PerformClick(), "Yes"))
         Assert.IsEmpty(Window.ListBox1.Items)
+        ' Serials grow across all offices: one of five digits is read whole.
+        Call New Dao().ExecuteDataTable("Insert into DMR(SN,tDate,Details,Active,Customer_ID) values(12345,'2082/01/02','Rice Rs 90',1,?)", CUSTOMER_ID)
+        Window.LoadData()
+        Window.ListBox1.SelectedIndex = 0
+        CallPrivate(Window, "ListBox1_Click", Window.ListBox1, EventArgs.Empty)
+        Assert.AreEqual({"Rice Rs 90", "2082/01/02"}, {Window.TxtDetails.Text, Window.TxtDate.Text})
     End Sub
 
     <Test> Public Sub MissingOrWrongFieldsAreRefused()

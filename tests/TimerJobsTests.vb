@@ -32,8 +32,9 @@
         Return True
     End Function
 
+    ''' <summary>A tick that misses the closing second still sends, once.</summary>
     <Test> Public Sub IncomeNoticeGoesToKeyPersonsAtClosingTime()
-        If RanUnder("2026-03-02 17:45:00") Then Exit Sub
+        If RanUnder("2026-03-02 17:46:00") Then Exit Sub
         MainForm = LogInCustomer("CleanMe")
         Dim mDao As New Dao
         mDao.ExecuteDataTable("Insert into KEYPERSON(SN,Name,Address,Mobile,Customer_ID,SendNotice) values(1,'Chair','','9800000021',?,1),(2,'Clerk','','9800000022',?,0)", CUSTOMER_ID, CUSTOMER_ID)
