@@ -75,7 +75,7 @@ Public Class Registration
                 ListBox1.Enabled = True
                 TxtCategory.Enabled = False
             ElseIf CmdDelete.Text = "Update" Then
-                strsql = "Update MemberCat set Name='" & Replace(TxtCategory.Text.ToString, "'", "''") & "' Where SN=" & Val(Mid(ListBox1.Text, 1, 3))
+                strsql = "Update MemberCat set Name='" & Replace(TxtCategory.Text.ToString, "'", "''") & "' Where SN=" & Val(Split(ListBox1.Text, " ")(0))
                 dao.ExecuteDataset(strsql)
                 LoadData()
                 CmdEdit.Text = "Edit"
@@ -86,7 +86,7 @@ Public Class Registration
                 ListBox1.Enabled = True
                 TxtCategory.Enabled = False
             Else
-                strsql = "Delete from MemberCat Where SN=" & Val(Mid(ListBox1.Text, 1, 3))
+                strsql = "Delete from MemberCat Where SN=" & Val(Split(ListBox1.Text, " ")(0))
                 If MsgBox("Are you sure to delete record?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.Yes Then
                     dao.ExecuteDataset(strsql)
                     LoadData()
@@ -100,9 +100,9 @@ Public Class Registration
     End Sub
 
     Private Sub ListBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.Click
-        LngcCode = Val(Mid(ListBox1.Text.ToString, 1, 3))
-        TxtCategory.Text = Mid(ListBox1.Text.ToString, 5)
-        ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
+        LngcCode = Val(Split(ListBox1.Text.ToString, " ")(0))
+        TxtCategory.Text = Mid(ListBox1.Text.ToString, InStr(ListBox1.Text.ToString, " ") + 1)
+        ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
         If LngcCode <> 0 Then
             CmdEdit.Enabled = True
             CmdDelete.Enabled = True
@@ -148,7 +148,7 @@ Public Class Registration
     End Sub
 
     Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
-        ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
+        ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
     End Sub
 
     Private Sub CmdMAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMAdd.Click
@@ -203,7 +203,7 @@ Public Class Registration
         Dim dao As New Dao
         Dim strsql As String
         Dim ngcode As Long
-        ngcode = Val(Mid(ListBox1.Text.ToString, 1, 3))
+        ngcode = Val(Split(ListBox1.Text.ToString, " ")(0))
         If ngcode = 0 Then
             MsgBox("Select SMS Group from the list.", MsgBoxStyle.Critical)
             Exit Sub
@@ -227,7 +227,7 @@ Public Class Registration
                 strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & ngcode & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & _
                 Replace(TxtMAddress.Text.ToString, "'", "''") & "','" & Replace(TxtMMobile.Text.ToString, "'", "''") & "')"
                 dao.ExecuteDataset(strsql)
-                ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
+                ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
                 CmdMAdd.Text = "&Add"
                 CmdMDelete.Text = "&Delete"
                 CmdMDelete.Enabled = False
@@ -242,7 +242,7 @@ Public Class Registration
                 Else
                     strsql = "Update Member set MName='" & Replace(TxtMName.Text.ToString, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "' Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
                     CmdMEdit.Text = "&Edit"
                     CmdMDelete.Text = "&Delete"
                     CmdMAdd.Enabled = True
@@ -259,7 +259,7 @@ Public Class Registration
                 Else
                     strsql = "Delete from Member Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(Mid(ListBox1.Text.ToString, 1, 3)), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
                     CmdMDelete.Enabled = False
                     CmdMAdd.Enabled = True
                     CmdMEdit.Enabled = False

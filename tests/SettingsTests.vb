@@ -133,16 +133,16 @@
 
     <Test> Public Sub MembersAreListedFromTheOfficesOwnGroups()
         Dim mDao As New Dao
-        mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(1,'2024 Batch',?),(2,'Others',?)", CUSTOMER_ID, CUSTOMER_ID + 1)
-        mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile) values(1,1,'Hari KC','Pokhara','9800000044'),(2,2,'Ram Rai','Pokhara','9800000045')")
+        mDao.ExecuteDataTable("Insert into MEMBERCAT(SN,Name,Customer_ID) values(1001,'2024 Batch',?),(2,'Others',?)", CUSTOMER_ID, CUSTOMER_ID + 1)
+        mDao.ExecuteDataTable("Insert into MEMBER(SN,MID,MName,Address,Mobile) values(1,1001,'Hari KC','Pokhara','9800000044'),(2,2,'Ram Rai','Pokhara','9800000045')")
         Dim Window As Registration = OpenFromSettings(Of Registration)("MemberRegistrationToolStripMenuItem")
         ' No group picked: the search keeps to the office's groups.
         Window.TxtSearch.Text = "pokhara"
         Assert.AreEqual({"Hari KC"}, Names(Window))
-        ' A group whose name starts with digits.
+        ' A group of four digits whose name starts with digits.
         Window.ListBox1.SelectedIndex = 0
         CallPrivate(Window, "ListBox1_Click", Window.ListBox1, EventArgs.Empty)
-        Assert.AreEqual({"Hari KC"}, Names(Window))
+        Assert.AreEqual({"Hari KC", "2024 Batch"}, {Names(Window).Single(), Window.TxtCategory.Text})
     End Sub
 
     <Test> Public Sub KeyNoticesAreAddedDatedTodayEditedAndDeleted()
