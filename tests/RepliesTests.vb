@@ -62,7 +62,8 @@
         Dim Today As String = New BSUtility().GetADToBS(Date.Today)
         mNext.ExecuteDataset("Insert into Tbl_ReceiptMemberAccident(Vehicle_No,Date,Member_Fee,Total) values('BA2KHA5','" & Replace(Today, "/", "÷") & "',100,700)")
         mNext.ExecuteDataset("Insert into MBilling(tDate,GTotal) values('" & Replace(Today, "/", "÷") & "',40)")
-        StringAssert.IsMatch("Rs. 100.00\r\n.*Rs. 700.00.*\r\n.*Rs. 40.00\r\nDate: " & Today & "\r\n-TESTOFFICE$", GetReply("Transport", "DTR", "", "9800000002", CUSTOMER_ID))
+        Assert.IsEmpty(AnswerDialogs(Sub() Reply = GetReply("Transport", "DTR", "", "9800000002", CUSTOMER_ID)))
+        StringAssert.IsMatch("Rs. 100.00\r\n.*Rs. 700.00.*\r\n.*Rs. 40.00\r\nDate: " & Today & "\r\n-TESTOFFICE$", Reply)
     End Sub
 
     <Test> Public Sub CleanMeRepliesFromBillings()

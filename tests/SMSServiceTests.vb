@@ -130,7 +130,7 @@
         W.TxtMobile.Text = "9800000030"
         Pick(Nothing).CmdSubmit.PerformClick()
         Assert.AreEqual("9800000032,9800000031", W.TxtMobile.Text)
-        Pick("123 Drivers").CmdAppend.PerformClick()
+        Assert.IsEmpty(AnswerDialogs(Sub() Pick("123 Drivers").CmdAppend.PerformClick()))
         Pick("Vehicles").CmdAppend.PerformClick()
         Assert.AreEqual("9800000032,9800000031,9700000033,9800000034", W.TxtMobile.Text)
         Assert.IsEmpty(Application.OpenForms.OfType(Of AcDetails)())
