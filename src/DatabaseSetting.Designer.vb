@@ -27,8 +27,8 @@ Partial Class DatabaseSetting
         Me.Label2 = New System.Windows.Forms.Label()
         Me.Label3 = New System.Windows.Forms.Label()
         Me.TxtFooter = New System.Windows.Forms.TextBox()
-        Me.TxtConnect = New System.Windows.Forms.Button()
-        Me.TxtSave = New System.Windows.Forms.Button()
+        Me.CmdConnect = New System.Windows.Forms.Button()
+        Me.CmdSave = New System.Windows.Forms.Button()
         Me.LblSN = New System.Windows.Forms.Label()
         Me.GrSQL = New System.Windows.Forms.GroupBox()
         Me.TxtDatabase = New System.Windows.Forms.ComboBox()
@@ -84,23 +84,23 @@ Partial Class DatabaseSetting
         Me.TxtFooter.Size = New System.Drawing.Size(188, 22)
         Me.TxtFooter.TabIndex = 5
         '
-        'TxtConnect
+        'CmdConnect
         '
-        Me.TxtConnect.Location = New System.Drawing.Point(389, 207)
-        Me.TxtConnect.Name = "TxtConnect"
-        Me.TxtConnect.Size = New System.Drawing.Size(75, 22)
-        Me.TxtConnect.TabIndex = 21
-        Me.TxtConnect.Text = "Connect"
-        Me.TxtConnect.UseVisualStyleBackColor = True
+        Me.CmdConnect.Location = New System.Drawing.Point(389, 207)
+        Me.CmdConnect.Name = "CmdConnect"
+        Me.CmdConnect.Size = New System.Drawing.Size(75, 22)
+        Me.CmdConnect.TabIndex = 21
+        Me.CmdConnect.Text = "Connect"
+        Me.CmdConnect.UseVisualStyleBackColor = True
         '
-        'TxtSave
+        'CmdSave
         '
-        Me.TxtSave.Location = New System.Drawing.Point(470, 207)
-        Me.TxtSave.Name = "TxtSave"
-        Me.TxtSave.Size = New System.Drawing.Size(73, 22)
-        Me.TxtSave.TabIndex = 22
-        Me.TxtSave.Text = "&Save"
-        Me.TxtSave.UseVisualStyleBackColor = True
+        Me.CmdSave.Location = New System.Drawing.Point(470, 207)
+        Me.CmdSave.Name = "CmdSave"
+        Me.CmdSave.Size = New System.Drawing.Size(73, 22)
+        Me.CmdSave.TabIndex = 22
+        Me.CmdSave.Text = "&Save"
+        Me.CmdSave.UseVisualStyleBackColor = True
         '
         'LblSN
         '
@@ -237,8 +237,8 @@ Partial Class DatabaseSetting
         Me.Controls.Add(Me.LblExam)
         Me.Controls.Add(Me.GrSQL)
         Me.Controls.Add(Me.LblSN)
-        Me.Controls.Add(Me.TxtSave)
-        Me.Controls.Add(Me.TxtConnect)
+        Me.Controls.Add(Me.CmdSave)
+        Me.Controls.Add(Me.CmdConnect)
         Me.Controls.Add(Me.TxtFooter)
         Me.Controls.Add(Me.Label3)
         Me.Controls.Add(Me.TxtStype)
@@ -259,8 +259,8 @@ Partial Class DatabaseSetting
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents TxtFooter As System.Windows.Forms.TextBox
-    Friend WithEvents TxtConnect As System.Windows.Forms.Button
-    Friend WithEvents TxtSave As System.Windows.Forms.Button
+    Friend WithEvents CmdConnect As System.Windows.Forms.Button
+    Friend WithEvents CmdSave As System.Windows.Forms.Button
     Friend WithEvents LblSN As System.Windows.Forms.Label
     Friend WithEvents GrSQL As System.Windows.Forms.GroupBox
     Friend WithEvents TxtPassword As System.Windows.Forms.TextBox

@@ -29,7 +29,7 @@ Public Class DatabaseSetting
             MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
-    Private Sub TxtSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSave.Click
+    Private Sub CmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSave.Click
         Try
             Dim mydao As New Dao
             Dim sqlDel As String = "Delete from Database_Setting WHERE Customer_ID=" & CUSTOMER_ID & ""
@@ -96,7 +96,7 @@ Public Class DatabaseSetting
 
     End Sub
 
-    Private Sub TxtConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtConnect.Click
+    Private Sub CmdConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdConnect.Click
         Try
             StrDatabaseType = TxtStype.Text
             StrDatabase = TxtDatabase.Text
@@ -116,7 +116,7 @@ Public Class DatabaseSetting
 
     End Sub
 
-    Private Sub TxtSPassword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtPassword.TextChanged
+    Private Sub TxtPassword_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtPassword.TextChanged
 
     End Sub
 

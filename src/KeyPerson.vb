@@ -189,7 +189,7 @@ Public Class KeyPerson
         End Try
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub KeyPerson_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Call ShowList(TxtSearch.Text.ToString)
     End Sub
 

@@ -44,7 +44,7 @@ Partial Class Main
         Me.serviceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.sMSServiceToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ChangePasswordToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem6 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ReportsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.AccountStatementToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MessageStatementToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.helpToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -53,7 +53,7 @@ Partial Class Main
         Me.helpToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripMenuItem4 = New System.Windows.Forms.ToolStripSeparator()
         Me.registerToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem5 = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.tmrTime = New System.Windows.Forms.Timer(Me.components)
         Me.panel1 = New System.Windows.Forms.Panel()
         Me.LblBalance = New System.Windows.Forms.Label()
@@ -70,7 +70,7 @@ Partial Class Main
         '
         Me.menuStrip1.AutoSize = False
         Me.menuStrip1.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.menuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.settingToolStripMenuItem, Me.ToolsToolStripMenuItem, Me.serviceToolStripMenuItem, Me.ToolStripMenuItem6, Me.helpToolStripMenuItem, Me.ToolStripMenuItem5})
+        Me.menuStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.settingToolStripMenuItem, Me.ToolsToolStripMenuItem, Me.serviceToolStripMenuItem, Me.ReportsToolStripMenuItem, Me.helpToolStripMenuItem, Me.ExitToolStripMenuItem})
         Me.menuStrip1.Location = New System.Drawing.Point(0, 0)
         Me.menuStrip1.Name = "menuStrip1"
         Me.menuStrip1.Padding = New System.Windows.Forms.Padding(0, 2, 0, 2)
@@ -203,13 +203,13 @@ Partial Class Main
         Me.ChangePasswordToolStripMenuItem.Size = New System.Drawing.Size(200, 26)
         Me.ChangePasswordToolStripMenuItem.Text = "Change Password"
         '
-        'ToolStripMenuItem6
+        'ReportsToolStripMenuItem
         '
-        Me.ToolStripMenuItem6.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AccountStatementToolStripMenuItem, Me.MessageStatementToolStripMenuItem})
-        Me.ToolStripMenuItem6.Image = CType(resources.GetObject("ToolStripMenuItem6.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem6.Name = "ToolStripMenuItem6"
-        Me.ToolStripMenuItem6.Size = New System.Drawing.Size(96, 35)
-        Me.ToolStripMenuItem6.Text = "Reports"
+        Me.ReportsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.AccountStatementToolStripMenuItem, Me.MessageStatementToolStripMenuItem})
+        Me.ReportsToolStripMenuItem.Image = CType(resources.GetObject("ReportsToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.ReportsToolStripMenuItem.Name = "ReportsToolStripMenuItem"
+        Me.ReportsToolStripMenuItem.Size = New System.Drawing.Size(96, 35)
+        Me.ReportsToolStripMenuItem.Text = "Reports"
         '
         'AccountStatementToolStripMenuItem
         '
@@ -264,12 +264,12 @@ Partial Class Main
         Me.registerToolStripMenuItem.Size = New System.Drawing.Size(145, 26)
         Me.registerToolStripMenuItem.Text = "Register"
         '
-        'ToolStripMenuItem5
+        'ExitToolStripMenuItem
         '
-        Me.ToolStripMenuItem5.Image = CType(resources.GetObject("ToolStripMenuItem5.Image"), System.Drawing.Image)
-        Me.ToolStripMenuItem5.Name = "ToolStripMenuItem5"
-        Me.ToolStripMenuItem5.Size = New System.Drawing.Size(69, 35)
-        Me.ToolStripMenuItem5.Text = "Exit"
+        Me.ExitToolStripMenuItem.Image = CType(resources.GetObject("ExitToolStripMenuItem.Image"), System.Drawing.Image)
+        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
+        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(69, 35)
+        Me.ExitToolStripMenuItem.Text = "Exit"
         '
         'tmrTime
         '
@@ -428,8 +428,8 @@ Partial Class Main
     Friend WithEvents ToolStripMenuItem4 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents SMSRechargeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Private WithEvents LblBalance As System.Windows.Forms.Label
-    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents AccountStatementToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MessageStatementToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SummaryReportsToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem

@@ -40,7 +40,7 @@ Partial Class SMSService
         Me.TabPage2 = New System.Windows.Forms.TabPage()
         Me.ChSend100 = New System.Windows.Forms.CheckBox()
         Me.LblScode = New System.Windows.Forms.Label()
-        Me.TxtSendDelete = New System.Windows.Forms.Button()
+        Me.CmdSendDelete = New System.Windows.Forms.Button()
         Me.CmdSendExport = New System.Windows.Forms.Button()
         Me.TxtSendText = New System.Windows.Forms.TextBox()
         Me.Label5 = New System.Windows.Forms.Label()
@@ -255,7 +255,7 @@ Partial Class SMSService
         Me.TabPage2.BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer))
         Me.TabPage2.Controls.Add(Me.ChSend100)
         Me.TabPage2.Controls.Add(Me.LblScode)
-        Me.TabPage2.Controls.Add(Me.TxtSendDelete)
+        Me.TabPage2.Controls.Add(Me.CmdSendDelete)
         Me.TabPage2.Controls.Add(Me.CmdSendExport)
         Me.TabPage2.Controls.Add(Me.TxtSendText)
         Me.TabPage2.Controls.Add(Me.Label5)
@@ -290,14 +290,14 @@ Partial Class SMSService
         Me.LblScode.Text = "0"
         Me.LblScode.Visible = False
         '
-        'TxtSendDelete
+        'CmdSendDelete
         '
-        Me.TxtSendDelete.Location = New System.Drawing.Point(628, 339)
-        Me.TxtSendDelete.Name = "TxtSendDelete"
-        Me.TxtSendDelete.Size = New System.Drawing.Size(67, 84)
-        Me.TxtSendDelete.TabIndex = 17
-        Me.TxtSendDelete.Text = "Delete"
-        Me.TxtSendDelete.UseVisualStyleBackColor = True
+        Me.CmdSendDelete.Location = New System.Drawing.Point(628, 339)
+        Me.CmdSendDelete.Name = "CmdSendDelete"
+        Me.CmdSendDelete.Size = New System.Drawing.Size(67, 84)
+        Me.CmdSendDelete.TabIndex = 17
+        Me.CmdSendDelete.Text = "Delete"
+        Me.CmdSendDelete.UseVisualStyleBackColor = True
         '
         'CmdSendExport
         '
@@ -736,7 +736,7 @@ Partial Class SMSService
     Friend WithEvents TxtDraftText As System.Windows.Forms.TextBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents TxtDraftSearch As System.Windows.Forms.TextBox
-    Friend WithEvents TxtSendDelete As System.Windows.Forms.Button
+    Friend WithEvents CmdSendDelete As System.Windows.Forms.Button
     Friend WithEvents CmdSendExport As System.Windows.Forms.Button
     Friend WithEvents TxtSendText As System.Windows.Forms.TextBox
     Friend WithEvents Label5 As System.Windows.Forms.Label

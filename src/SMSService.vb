@@ -335,7 +335,7 @@ Public Class SMSService
         End Try
     End Sub
 
-    Private Sub TxtSendDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSendDelete.Click
+    Private Sub CmdSendDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSendDelete.Click
         DeleteRow("SMS_OUT", LblScode.Text, 1)
     End Sub
 

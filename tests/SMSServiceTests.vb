@@ -170,7 +170,7 @@
 
     <Test> Public Sub DeleteRemovesTheClickedRowOnEachTab()
         AddMessages()
-        For Each Tab As Object() In New Object()() {New Object() {1, "LstSend", W.TxtSendDelete, "SMS_OUT"}, New Object() {2, "LstReceive", W.CmdReceiveDelete, "SMS_IN"}, New Object() {3, "LstDraft", W.CmdDraftDelete, "SMS_OUT"}}
+        For Each Tab As Object() In New Object()() {New Object() {1, "LstSend", W.CmdSendDelete, "SMS_OUT"}, New Object() {2, "LstReceive", W.CmdReceiveDelete, "SMS_IN"}, New Object() {3, "LstDraft", W.CmdDraftDelete, "SMS_OUT"}}
             W.TabControl1.SelectedIndex = Tab(0)
             ClickFirst(Tab(1))
             Dim Mobile As String = Lst(Tab(1)).Items(0).SubItems(2).Text

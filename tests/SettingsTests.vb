@@ -33,8 +33,8 @@
         Dim Window As DatabaseSetting = OpenFromSettings(Of DatabaseSetting)("databaseSettingToolStripMenuItem")
         Assert.AreEqual({"Transport", "localhost", "Transport", "sa", "SmsNet.sa", "TESTOFFICE"}, {Window.TxtStype.Text, Window.TxtServer.Text, Window.TxtDatabase.Text, Window.TxtUser.Text, Window.TxtPassword.Text, Window.TxtFooter.Text})
         Window.TxtFooter.Text = "NEW SENDER"
-        Assert.AreEqual({"Record saved."}, AnswerDialogs(Sub() Window.TxtSave.PerformClick()))
-        Assert.AreEqual({"Record saved."}, AnswerDialogs(Sub() Window.TxtSave.PerformClick()))
+        Assert.AreEqual({"Record saved."}, AnswerDialogs(Sub() Window.CmdSave.PerformClick()))
+        Assert.AreEqual({"Record saved."}, AnswerDialogs(Sub() Window.CmdSave.PerformClick()))
         Dim Rows As DataTable = New Dao().ExecuteDataTable("Select Send_By from DATABASE_SETTING Where Customer_ID=?", CUSTOMER_ID)
         Assert.AreEqual(1, Rows.Rows.Count)
         Assert.AreEqual("NEW SENDER", Rows.Rows(0)("Send_By"))
@@ -47,19 +47,19 @@
 
     <Test> Public Sub TestConnectionSucceedsOnlyWithTheRightPassword()
         Dim Window As DatabaseSetting = OpenFromSettings(Of DatabaseSetting)("databaseSettingToolStripMenuItem")
-        Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.CmdConnect.PerformClick()))
         ' A database name tried and refused leaves the office on the database it saved.
         Window.TxtDatabase.Text = "Nowhere"
-        Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.CmdConnect.PerformClick()))
         Assert.DoesNotThrow(Sub() Call New NextDAO().ExecuteDataTable("Select * from Tbl_Vehicle_MemberInfo"))
         Window.TxtDatabase.Text = "Transport"
         Window.TxtPassword.Text = "wrong"
-        Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        Assert.AreEqual({"Selected database not connected."}, AnswerDialogs(Sub() Window.CmdConnect.PerformClick()))
         ' An office that has not saved a setting yet, none loaded at the start, connects with the values typed in.
         Call New Dao().ExecuteDataTable("Delete from DATABASE_SETTING")
         StrServer = Nothing : StrDatabase = Nothing : StrUser = Nothing : StrPassword = Nothing
         Window.TxtPassword.Text = "SmsNet.sa"
-        Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.TxtConnect.PerformClick()))
+        Assert.AreEqual({"Test connection succeeded."}, AnswerDialogs(Sub() Window.CmdConnect.PerformClick()))
     End Sub
 
     <Test> Public Sub KeyPersonsAreAddedSearchedEditedAndDeleted()
@@ -177,7 +177,7 @@
     <Test> Public Sub MissingOrWrongFieldsAreRefused()
         Dim Setting As DatabaseSetting = OpenFromSettings(Of DatabaseSetting)("databaseSettingToolStripMenuItem")
         Setting.TxtUser.Text = ""
-        Assert.AreEqual({"Enter Server Login UserName."}, AnswerDialogs(Sub() Setting.TxtSave.PerformClick()))
+        Assert.AreEqual({"Enter Server Login UserName."}, AnswerDialogs(Sub() Setting.CmdSave.PerformClick()))
         Assert.AreEqual("sa", New Dao().GetSingleResult("Select User_Name from DATABASE_SETTING"))
 
         Dim Persons As KeyPerson = OpenFromSettings(Of KeyPerson)("keyPersonSettingToolStripMenuItem")
