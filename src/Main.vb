@@ -18,8 +18,8 @@ Public Class Main
     ''' </summary>
     Public Function IsAlreadySent(ByVal StrMob As String, StrToDay As String) As Boolean
         Dim mDao As New Dao
-        Dim control As String = "Select Mobile_Number from SMS_OUT Where Cast(Sent_Date as Date)='" & SqlText(StrToDay) & "' and Left(SMS_MESSAGE,14)='INCOME DETAILS' and Mobile_Number='" & SqlText(StrMob) & "' and Customer_ID=" & CUSTOMER_ID
-        Dim rs As DataTable = mDao.ExecuteDataTable(control)
+        Dim strSQL As String = "Select Mobile_Number from SMS_OUT Where Cast(Sent_Date as Date)='" & SqlText(StrToDay) & "' and Left(SMS_MESSAGE,14)='INCOME DETAILS' and Mobile_Number='" & SqlText(StrMob) & "' and Customer_ID=" & CUSTOMER_ID
+        Dim rs As DataTable = mDao.ExecuteDataTable(strSQL)
         For Each rw As DataRow In rs.Rows
             Return True
         Next
@@ -75,9 +75,9 @@ Public Class Main
                         ' GetReplyMe in place of an account code.
                         Dim nepaliDay As Long = Mid(bsObj.GetADToBS(Date.Today), 9, 2)
                         Dim command As String = "INC"
-                        Dim control As String = "Select Mobile from keyPerson Where SendNotice=1 and Customer_ID=" & CUSTOMER_ID
+                        Dim strSQL As String = "Select Mobile from keyPerson Where SendNotice=1 and Customer_ID=" & CUSTOMER_ID
                         Dim mDao As New Dao
-                        Dim rs As DataTable = mDao.ExecuteDataTable(control)
+                        Dim rs As DataTable = mDao.ExecuteDataTable(strSQL)
                         Dim strReply As String = ""
                         Dim isReplySaved As Boolean
                         For Each rw As DataRow In rs.Rows
@@ -92,8 +92,8 @@ Public Class Main
                                     isReplySaved = True
                                 End If
                                 If strReply <> "" Then
-                                    Dim controls As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrMob) & "','" & CurrDate & "',0,N'" & SqlText(strReply) & "','" & CurrDate & "'," & CUSTOMER_ID & ",0)"
-                                    mDao.ExecuteDataset(controls)
+                                    Dim strInsert As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrMob) & "','" & CurrDate & "',0,N'" & SqlText(strReply) & "','" & CurrDate & "'," & CUSTOMER_ID & ",0)"
+                                    mDao.ExecuteDataset(strInsert)
                                 End If
                             End If
                         Next
@@ -131,8 +131,6 @@ Public Class Main
                 If Tcount >= 10 Then
                     LblInbox.Text = GetRecord("SMS_IN")
                     LbloutBox.Text = GetRecord("SMS_OUT")
-                    Dim nbs As New BSUtility
-                    Dim NepaliDate As String = nbs.GetADToBS(DateTime.Now.ToString)
                     Tcount = 0
                     If CUSTOMER_ID <> 0 Then
                         LblMessage.Text = "Waiting for incoming message(s)."
@@ -176,11 +174,11 @@ Public Class Main
                 ' user and sets RESPONSE_CODE to 1 on the customer's rows that still have
                 ' RESPONSE_CODE 0.
                 If bal <> 0 And bal <= 20 Then
-                    Dim controls As String = "Update Users set Disable=1 Where Customer_ID=" & CUSTOMER_ID
-                    Dim controlCode As String = "Update SMS_OUT set RESPONSE_CODE=1 Where RESPONSE_CODE=0 and Customer_ID=" & CUSTOMER_ID
+                    Dim strUpdate As String = "Update Users set Disable=1 Where Customer_ID=" & CUSTOMER_ID
+                    Dim strUpdateCode As String = "Update SMS_OUT set RESPONSE_CODE=1 Where RESPONSE_CODE=0 and Customer_ID=" & CUSTOMER_ID
                     Dim mDao As New Dao
-                    mDao.ExecuteDataTable(controls)
-                    mDao.ExecuteDataTable(controlCode)
+                    mDao.ExecuteDataTable(strUpdate)
+                    mDao.ExecuteDataTable(strUpdateCode)
                     LblBalance.Text = "Your Account has been disabled."
                 End If
             Else
@@ -191,8 +189,8 @@ Public Class Main
                     Dim mDao As New Dao
                     ' Counts every Low Balance Alert ever sent to each enabled customer's mobile.
                     ' "Low Balance Alert!" is 18 characters.
-                    Dim control As String = "Select Customer.ID,Customer.NAME,Customer.Mobile,COUNT(Customer_ID) as Cc from Customer Inner Join SMS_OUT on Customer.MOBILE  =sms_out.MOBILE_NUMBER Where left(SMS_MESSAGE,18)='Low Balance Alert!' and CUSTOMER.Disable=0 group by Customer.ID,Customer.NAME,Customer.Mobile"
-                    Dim rs As DataTable = mDao.ExecuteDataTable(control)
+                    Dim strSQL As String = "Select Customer.ID,Customer.NAME,Customer.Mobile,COUNT(Customer_ID) as Cc from Customer Inner Join SMS_OUT on Customer.MOBILE  =sms_out.MOBILE_NUMBER Where left(SMS_MESSAGE,18)='Low Balance Alert!' and CUSTOMER.Disable=0 group by Customer.ID,Customer.NAME,Customer.Mobile"
+                    Dim rs As DataTable = mDao.ExecuteDataTable(strSQL)
                     For Each rw As DataRow In rs.Rows
                         Dim CurrDateTime As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
                         Dim CustomerID As Integer = rw("ID")
@@ -204,10 +202,10 @@ Public Class Main
                             Dim StrMsg As String = "Dear " & StrName & vbCrLf & "your SMS account has been suspended due to low balanace." & vbCrLf & "-Telvevel Support"
                             ' Customer_ID 0 marks a system message. FoundAlert looks only at such
                             ' rows.
-                            Dim controls As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrTo) & "','" & CurrDateTime & "',0,N'" & SqlText(StrMsg) & "','" & CurrDateTime & "',0,0)"
-                            mDao.ExecuteDataset(controls)
-                            Dim cControl As String = "Update Customer set Disable=1 Where ID=" & CustomerID
-                            mDao.ExecuteDataset(cControl)
+                            Dim strInsert As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrTo) & "','" & CurrDateTime & "',0,N'" & SqlText(StrMsg) & "','" & CurrDateTime & "',0,0)"
+                            mDao.ExecuteDataset(strInsert)
+                            Dim strUpdate As String = "Update Customer set Disable=1 Where ID=" & CustomerID
+                            mDao.ExecuteDataset(strUpdate)
                         End If
                     Next
 
@@ -218,8 +216,8 @@ Public Class Main
                     ' Recharge 900, Consumed 400, SMSC 250, SMSCount 150, PERSMSRS 0.5 gives 900 -
                     ' (400 + 50) = 450, so an alert is raised. The inner join leaves out customers
                     ' with no SMS_OUT rows outside today.
-                    Dim strControl As String = "Select s.ID,s.name,s.mobile,s.disable,RunningCount=isnull(s.SMSC,0),ConsumedCount=isnull(r.SMSCount,0),DueCount=(isnull(s.SMSC,0)-isnull(r.SMSCount,0)),RunningDue=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS, Recharge=isnull(r.Recharge,0),ConsumedRs=isnull(r.Consumed,0), TotalConsumed=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS+isnull(r.Consumed,0),s.PERSMSRS,BalDue=isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS) From (Select Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,SUM(SMS_OUT.Credit_Consumed) as SMSC,Customer.PERSMSRS  from Customer Inner Join SMS_OUT on Customer.ID=SMS_OUT.Customer_ID Where Cast(SMS_out.Sent_Date as Date)<>'" & CurrDate & "' and left(SMS_MESSAGE,18) <>'Low Balance Alert!' Group by Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,Customer.PERSMSRS) S  Left Join (Select CUSTOMER_ID,SUM(SMS_COUNT) as SMSCount,SUM(DEBIT) as Recharge,SUM(Credit) as Consumed from CUSTOMER_TRANSACTION Group by CUSTOMER_ID) R on s.ID=r.CUSTOMER_ID  Where (isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS))<=500 and s.disable=0 order by s.ID"
-                    Dim rs1 As DataTable = mDao.ExecuteDataTable(strControl)
+                    Dim strSQL1 As String = "Select s.ID,s.name,s.mobile,s.disable,RunningCount=isnull(s.SMSC,0),ConsumedCount=isnull(r.SMSCount,0),DueCount=(isnull(s.SMSC,0)-isnull(r.SMSCount,0)),RunningDue=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS, Recharge=isnull(r.Recharge,0),ConsumedRs=isnull(r.Consumed,0), TotalConsumed=(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS+isnull(r.Consumed,0),s.PERSMSRS,BalDue=isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS) From (Select Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,SUM(SMS_OUT.Credit_Consumed) as SMSC,Customer.PERSMSRS  from Customer Inner Join SMS_OUT on Customer.ID=SMS_OUT.Customer_ID Where Cast(SMS_out.Sent_Date as Date)<>'" & CurrDate & "' and left(SMS_MESSAGE,18) <>'Low Balance Alert!' Group by Customer.ID,Customer.Name,Customer.Mobile,Customer.Disable,Customer.PERSMSRS) S  Left Join (Select CUSTOMER_ID,SUM(SMS_COUNT) as SMSCount,SUM(DEBIT) as Recharge,SUM(Credit) as Consumed from CUSTOMER_TRANSACTION Group by CUSTOMER_ID) R on s.ID=r.CUSTOMER_ID  Where (isnull(r.Recharge,0)-(isnull(r.Consumed,0)+(isnull(s.SMSC,0)-isnull(r.SMSCount,0))*s.PERSMSRS))<=500 and s.disable=0 order by s.ID"
+                    Dim rs1 As DataTable = mDao.ExecuteDataTable(strSQL1)
                     For Each rw As DataRow In rs1.Rows
                         Dim CurrDateTime As String = Format(Now, "yyyy-MM-dd HH:mm:ss")
                         Dim StrMobile As String = rw("Mobile").ToString
@@ -230,8 +228,8 @@ Public Class Main
                         ' FoundAlert limits alerts to one per mobile per date. CurrDate here is
                         ' yyyy-MM-dd.
                         If FoundAlert(StrMobile, CurrDate) = False Then
-                            Dim controls As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrMobile) & "','" & CurrDateTime & "',0,N'" & SqlText(StrMsg) & "','" & CurrDateTime & "',0,0)"
-                            mDao.ExecuteDataset(controls)
+                            Dim strInsert As String = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,RNO) VALUES('" & SqlText(StrMobile) & "','" & CurrDateTime & "',0,N'" & SqlText(StrMsg) & "','" & CurrDateTime & "',0,0)"
+                            mDao.ExecuteDataset(strInsert)
                         End If
 
                     Next
@@ -252,8 +250,8 @@ Public Class Main
     Public Function FoundAlert(ByVal StrMobile As String, ByVal StrDate As String) As Boolean
         Try
             Dim mDao As New Dao
-            Dim control As String = "Select ID from SMS_OUT Where Customer_ID=0 and MOBILE_NUMBER ='" & SqlText(StrMobile) & "' and Cast(SMS_out.Sent_Date as Date)='" & SqlText(StrDate) & "' and left(SMS_MESSAGE,18)='Low Balance Alert!'"
-            Dim rs As DataTable = mDao.ExecuteDataTable(control)
+            Dim strSQL As String = "Select ID from SMS_OUT Where Customer_ID=0 and MOBILE_NUMBER ='" & SqlText(StrMobile) & "' and Cast(SMS_out.Sent_Date as Date)='" & SqlText(StrDate) & "' and left(SMS_MESSAGE,18)='Low Balance Alert!'"
+            Dim rs As DataTable = mDao.ExecuteDataTable(strSQL)
             Dim Wasfound As Boolean = False
             For Each rw As DataRow In rs.Rows
                 Wasfound = True
@@ -272,17 +270,14 @@ Public Class Main
     ''' </summary>
     Public Function ListMessages() As String
         Dim Mobile As String = ""
-        Dim NepaliDate As String = "00/00/0000"
-        Dim CurrentTime As String = "00:00:00"
+        Dim SentDate As String = "00/00/0000"
         Dim Rmsg As String = ""
-        Dim StrID As Integer = 0
-        Dim strCurrDate As String = Now
-        Dim strControl As String = ""
+        Dim strSQL As String = ""
         Dim OfficeCode As Long = 0
         Dim StrSpace As String = ""
         Dim FindSpace As Integer = 0
         Dim AccCode As String = "0"
-        Dim BranchID As Integer = 0
+        Dim SMSInID As Integer = 0
         Dim RCode As String = "0"
         Dim ClientID As String = "0"
         Dim Commands As String = "YBS_INF_MEM_INS_HLP_MST_INC_MRB_PMT_DUE_BAL_LST_DTR_DMR_MSK_RES_DKN"
@@ -292,11 +287,11 @@ Public Class Main
         Try
             Dim mDao As New Dao
             Dim mNext As New NextDAO
-            strControl = "Select * from SMS_IN Where OFFICE_CODE IS NULL"
-            Dim rs As DataTable = mDao.ExecuteDataTable(strControl)
+            strSQL = "Select * from SMS_IN Where OFFICE_CODE IS NULL"
+            Dim rs As DataTable = mDao.ExecuteDataTable(strSQL)
             For Each rw1 As DataRow In rs.Rows
                 If StrSoftType = "Registration" Then
-                    BranchID = rw1("ID").ToString
+                    SMSInID = rw1("ID").ToString
                     Mobile = rw1("MOBILE_NUMBER").ToString
                     Rmsg = rw1("SMS_MESSAGE").ToString
                     ' Removes all spaces, then drops the first three characters, which are the
@@ -313,10 +308,10 @@ Public Class Main
                     ' account starts at 15.
                     ClientID = UCase(Mid(StrSpace, FindSpace + 1, 9))
                     AccCode = UCase(Mid(StrSpace, FindSpace + 11, 12))
-                    mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & RCode & "',ACCODE='0' WHERE ID=" & BranchID)
+                    mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & RCode & "',ACCODE='0' WHERE ID=" & SMSInID)
                     LblMessage.Text = "Message(s) received from: " & Mobile
                 Else
-                    BranchID = rw1("ID").ToString
+                    SMSInID = rw1("ID").ToString
                     Mobile = rw1("MOBILE_NUMBER").ToString
                     Rmsg = rw1("SMS_MESSAGE").ToString
                     StrSpace = Mid(Replace(Rmsg, " ", ""), 4)
@@ -326,20 +321,19 @@ Public Class Main
                     ' InStr returns the first match. It points just past the dash only while
                     ' nothing earlier in the text holds the same three characters.
                     FindSpace = InStr(StrSpace, RCode, vbTextCompare)
-                    Dim StrLen As String = Len(UCase(Mid(StrSpace, FindSpace + 4)))
                     ' Val keeps only the leading digits of up to 15 characters. "12AB" gives 12,
                     ' and text with no leading digit gives 0.
                     AccCode = Val(UCase(Mid(StrSpace, FindSpace + 4, 15)))
-                    mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & SqlText(RCode) & "',ACCODE='" & AccCode & "' WHERE ID=" & BranchID)
+                    mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & SqlText(RCode) & "',ACCODE='" & AccCode & "' WHERE ID=" & SMSInID)
                     LblMessage.Text = "Message(s) received from: " & Mobile
                 End If
 
             Next
             ' Administrator (CUSTOMER_ID = 0): only the last row tagged above is marked processed
-            ' and its mobile returned. BranchID holds the SMS_IN row ID here.
+            ' and its mobile returned.
             If CUSTOMER_ID = 0 Then
-                If BranchID <> 0 Then
-                    mDao.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                If SMSInID <> 0 Then
+                    mDao.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                     Return Mobile
                 End If
             End If
@@ -348,11 +342,11 @@ Public Class Main
                 Dim mDao1 As New Dao
                 ' Handles one pending message per call. There is no ORDER BY, so the database
                 ' decides which row comes first.
-                strControl = "Select Top 1 * from SMS_IN Where PROCESS_STATUS=0 and OFFICE_CODE=" & CUSTOMER_ID
-                Dim rs1 As DataTable = mDao1.ExecuteDataTable(strControl)
+                strSQL = "Select Top 1 * from SMS_IN Where PROCESS_STATUS=0 and OFFICE_CODE=" & CUSTOMER_ID
+                Dim rs1 As DataTable = mDao1.ExecuteDataTable(strSQL)
                 For Each rw1 As DataRow In rs1.Rows
                     If StrSoftType = "Registration" Then
-                        BranchID = rw1("ID").ToString
+                        SMSInID = rw1("ID").ToString
                         Mobile = rw1("MOBILE_NUMBER").ToString
                         Rmsg = rw1("SMS_MESSAGE").ToString
                         StrSpace = Mid(Replace(Rmsg, " ", ""), 4)
@@ -361,10 +355,10 @@ Public Class Main
                         RCode = "RES"
                         ClientID = UCase(Mid(StrSpace, FindSpace + 1, 9))
                         AccCode = UCase(Mid(StrSpace, FindSpace + 11, 12))
-                        mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & RCode & "',ACCODE='0' WHERE ID=" & BranchID)
+                        mDao.ExecuteDataset("Update SMS_IN SET OFFICE_CODE=" & OfficeCode & ",REQUEST='" & RCode & "',ACCODE='0' WHERE ID=" & SMSInID)
                         LblMessage.Text = "Message(s) received from: " & Mobile
                     Else
-                        BranchID = rw1("ID").ToString
+                        SMSInID = rw1("ID").ToString
                         Mobile = rw1("MOBILE_NUMBER").ToString
                         Rmsg = rw1("SMS_MESSAGE").ToString
                         StrSpace = Mid(Replace(Rmsg, " ", ""), 4)
@@ -395,7 +389,7 @@ Public Class Main
                         ' closed with no reply and returned straight away.
                         If IsFound = False Then
                             If CUSTOMER_ID = OfficeCode Then
-                                mDao.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 Return Mobile
                             End If
                         End If
@@ -406,11 +400,11 @@ Public Class Main
                     If (RCode = "DMR" Or RCode = "DKN") And CUSTOMER_ID = OfficeCode Then
                         Dim MesgReply As String = GetReplyKeyNotice(RCode, Mobile)
                         If MesgReply <> "" And GetCurrentBalance(OfficeCode) > 20 Then
-                            mDao1.ExecuteDataTable("INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES(?,?,0,?,?,?,?,0)", Mobile, Now, MesgReply, Now, OfficeCode, BranchID)
+                            mDao1.ExecuteDataTable("INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES(?,?,0,?,?,?,?,0)", Mobile, Now, MesgReply, Now, OfficeCode, SMSInID)
                         Else
                             Mobile = ""
                         End If
-                        mDao1.ExecuteDataTable("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=?", BranchID)
+                        mDao1.ExecuteDataTable("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=?", SMSInID)
                         Return Mobile
                     End If
 
@@ -420,7 +414,7 @@ Public Class Main
                     If StrSoftType = "Transport" Then
                         If RCode = "YBS" Or RCode = "INF" Or RCode = "MEM" Or RCode = "INS" Or RCode = "HLP" Or RCode = "MST" Then
                             Dim strSQL1 As String
-                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
+                            SentDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
 
                             Dim MesgReply As String = GetReply(StrSoftType, RCode, AccCode, Mobile, OfficeCode)
                             If MesgReply <> "" Then
@@ -430,27 +424,27 @@ Public Class Main
                                 ' Transport and CleanMe need a balance above 20, Cooperative above
                                 ' 10. School and Registration do not check the balance.
                                 If bal > 20 Then
-                                    strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & NepaliDate & "',0,N'" & SqlText(MesgReply) & "','" & NepaliDate & "'," & OfficeCode & "," & BranchID & ",0)"
+                                    strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & SentDate & "',0,N'" & SqlText(MesgReply) & "','" & SentDate & "'," & OfficeCode & "," & SMSInID & ",0)"
                                     mDao1.ExecuteDataset(strSQL1)
-                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 Else
                                     Mobile = ""
-                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 End If
                             Else
                                 Mobile = ""
-                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                             End If
                         Else
                             Mobile = ""
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         End If
                     ElseIf StrSoftType = "CleanMe" Then
                         Dim mNext2 As New NextDAO
                         If RCode = "PMT" Or RCode = "DUE" Or RCode = "MRB" Or RCode = "INC" Then
                             Dim strSQL1 As String
 
-                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
+                            SentDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
                             Dim MesgReply As String = GetReplyMe(RCode, Val(AccCode), Mobile, OfficeCode)
                             If MesgReply <> "" Then
                                 MesgReply = MesgReply & vbCr & "-" & StrSender
@@ -460,55 +454,54 @@ Public Class Main
                                     Dim bal As Double = GetCurrentBalance(OfficeCode)
                                     If bal > 20 Then
                                         LblMessage.Text = "Sending message(s) to: " & Mobile
-                                        strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & NepaliDate & "',0,N'" & SqlText(MesgReply) & "','" & NepaliDate & "'," & OfficeCode & "," & BranchID & ",0)"
+                                        strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & SentDate & "',0,N'" & SqlText(MesgReply) & "','" & SentDate & "'," & OfficeCode & "," & SMSInID & ",0)"
                                         mDao1.ExecuteDataset(strSQL1)
-                                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                     Else
                                         Mobile = ""
-                                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                     End If
                                 Else
                                     Mobile = ""
-                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 End If
 
 
                             Else
                                 Mobile = ""
-                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                             End If
                         Else
                             Mobile = ""
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         End If
 
                     ElseIf StrSoftType = "Cooperative" Then
                         Dim mNext1 As New NextDAO
                         If RCode = "MST" Or RCode = "BAL" Or RCode = "LST" Or RCode = "DTR" Then
                             Dim strSQL1 As String
-                            NepaliDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
-                            Dim sqlDate As String = Format(Now, "yyyy-MM-dd") & " 00:00:00.000"
+                            SentDate = Format(Now, "yyyy-MM-dd HH:mm:ss")
                             Dim MesgReply As String = GetReplyCAS(RCode, Val(AccCode), Mobile, OfficeCode)
                             If MesgReply <> "" Then
                                 Dim bal As Double = GetCurrentBalance(OfficeCode)
                                 If bal > 10 Then
                                     LblMessage.Text = "Sending message(s) to: " & Mobile
                                     MesgReply = MesgReply & vbCrLf & "-" + StrSender
-                                    strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & NepaliDate & "',0,'" & SqlText(MesgReply) & "','" & NepaliDate & "'," & OfficeCode & "," & BranchID & ",0)"
+                                    strSQL1 = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO) VALUES('" & SqlText(Mobile) & "','" & SentDate & "',0,'" & SqlText(MesgReply) & "','" & SentDate & "'," & OfficeCode & "," & SMSInID & ",0)"
                                     LblMessage.Text = "Sending message(s) to: " & Mobile
                                     mDao1.ExecuteDataset(strSQL1)
-                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 Else
                                     Mobile = ""
-                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                    mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                                 End If
                             Else
                                 Mobile = ""
-                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                             End If
                         Else
                             Mobile = ""
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         End If
                     ElseIf StrSoftType = "School" Then
 
@@ -519,41 +512,38 @@ Public Class Main
                             AccCode = UCase(Mid(StrSpace, FindSpace + 4))
                             Dim FindID As Long = Val(AccCode)
                             ' School and Registration store the date as MM/dd/yyyy.
-                            NepaliDate = Format(Now, "MM/dd/yyyy")
-                            CurrentTime = Format(Now, "hh:mm:ss")
+                            SentDate = Format(Now, "MM/dd/yyyy")
                             Dim MesgReply As String = GetReplySchool(RCode, FindID, Mobile)
                             If MesgReply <> "" Then
-                                strControl = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO)VALUES('" & SqlText(Mobile) & "','" & NepaliDate & "',0,'" & SqlText(MesgReply) & "','" & NepaliDate & "'," & OfficeCode & "," & BranchID & ",0)"
+                                strSQL = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO)VALUES('" & SqlText(Mobile) & "','" & SentDate & "',0,'" & SqlText(MesgReply) & "','" & SentDate & "'," & OfficeCode & "," & SMSInID & ",0)"
                                 LblMessage.Text = "Sending message(s) to: " & Mobile
-                                mDao1.ExecuteDataset(strControl)
-                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao1.ExecuteDataset(strSQL)
+                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                             Else
                                 Mobile = ""
-                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                                mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                             End If
                         Else
                             Mobile = ""
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         End If
                     ElseIf StrSoftType = "Registration" Then
-                        NepaliDate = Format(Now, "MM/dd/yyyy")
-                        CurrentTime = Format(Now, "hh:mm:ss")
-                        Dim strControls As String
-                        Dim strMsg As String
+                        SentDate = Format(Now, "MM/dd/yyyy")
+                        Dim strInsert As String
                         Dim MesgReply As String = GetSecurityCode(ClientID, AccCode, Mobile)
                         If MesgReply <> "" Then
                             Rmsg = "DEAR USER," & vbCrLf & "YOUR SECURITY CODE IS: " & MesgReply & vbCrLf & vbCrLf & " THANK YOU." & vbCrLf & "-" & StrSender
-                            strControls = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO)VALUES('" & SqlText(Mobile) & "','" & NepaliDate & "',0,'" & SqlText(Rmsg) & "','" & NepaliDate & "'," & OfficeCode & "," & BranchID & ",0)"
+                            strInsert = "INSERT INTO SMS_OUT(Mobile_Number,Sent_Date,Sent_Status,SMS_Message,SMS_To_Send_Date,Customer_ID,SMS_IN_ID,RNO)VALUES('" & SqlText(Mobile) & "','" & SentDate & "',0,'" & SqlText(Rmsg) & "','" & SentDate & "'," & OfficeCode & "," & SMSInID & ",0)"
                             LblMessage.Text = "Sending message(s) to: " & Mobile
-                            mDao1.ExecuteDataset(strControls)
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset(strInsert)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         Else
                             Mobile = ""
-                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                            mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                         End If
                     Else
                         Mobile = ""
-                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & BranchID)
+                        mDao1.ExecuteDataset("Update SMS_IN SET PROCESS_STATUS=1 WHERE ID=" & SMSInID)
                     End If
                 Next
             Else
@@ -601,14 +591,14 @@ Public Class Main
             End If
         Else
             Dim mNext As New NextDAO
-            Dim strControl As String
+            Dim strSQL As String
             If Syntax = "DTR" Then
-                strControl = "Select * from SMSSetting Where MCode=" & aCode & " and StopService=0 and DateTo>='" & strNepaliDate & "'"
+                strSQL = "Select * from SMSSetting Where MCode=" & aCode & " and StopService=0 and DateTo>='" & strNepaliDate & "'"
             Else
-                strControl = "Select * from SMSSetting Where Accode=" & aCode & " and StopService=0 and DateTo>='" & strNepaliDate & "'"
+                strSQL = "Select * from SMSSetting Where Accode=" & aCode & " and StopService=0 and DateTo>='" & strNepaliDate & "'"
             End If
 
-            Dim rs As DataTable = mNext.ExecuteDataTable(strControl)
+            Dim rs As DataTable = mNext.ExecuteDataTable(strSQL)
             For Each rw As DataRow In rs.Rows
                 strTo = rw("Mobile").ToString
                 If MB = strTo Then
@@ -657,8 +647,8 @@ EH:
         If StrSoftType = "Chamber" Then
             If IsMember = False Then
                 Dim mNext As New NextDAO
-                Dim strControl As String = "Select FTel from Membership Where FTel='" & SqlText(StrMobile) & "'"
-                Dim rs2 As DataTable = mNext.ExecuteDataTable(strControl)
+                Dim strSQL2 As String = "Select FTel from Membership Where FTel='" & SqlText(StrMobile) & "'"
+                Dim rs2 As DataTable = mNext.ExecuteDataTable(strSQL2)
                 For Each rw As DataRow In rs2.Rows
                     strTo = rw("Ftel").ToString
                     If StrMobile = strTo Then
@@ -680,22 +670,19 @@ EH:
         ' contain a space, or FindSpace is 0 and Mid throws.
         Dim FindSpace As Integer = InStr(Now, " ", vbBinaryCompare)
         Dim strNow As String = Mid(Now, 1, FindSpace - 1)
-        Dim controls As String = "UPDATE Send SET Send = true, Status = 'Sent',  [date] = '" & strNow & "', [Time] =" & mDao.FilterString(Format(Now, "HH:mm:ss")) & "  WHERE SN=" & sn
-        Dim rs As DataTable = mDao.ExecuteDataTable(controls)
+        Dim strUpdate As String = "UPDATE Send SET Send = true, Status = 'Sent',  [date] = '" & strNow & "', [Time] =" & mDao.FilterString(Format(Now, "HH:mm:ss")) & "  WHERE SN=" & sn
+        Dim rs As DataTable = mDao.ExecuteDataTable(strUpdate)
     End Sub
     Public Sub MarkAsError(ByVal sn As Integer)
         Dim mDao As New Dao
         Dim FindSpace As Integer = InStr(Now, " ", vbBinaryCompare)
         Dim strNow As String = Mid(Now, 1, FindSpace - 1)
-        Dim controls As String = "UPDATE Send SET Status = 'Error', [date] = '" & strNow & "', [Time] =" & mDao.FilterString(Format(Now, "HH:mm:ss")) & "  WHERE SN=" & sn
-        Dim rs As DataTable = mDao.ExecuteDataTable(controls)
+        Dim strUpdate As String = "UPDATE Send SET Status = 'Error', [date] = '" & strNow & "', [Time] =" & mDao.FilterString(Format(Now, "HH:mm:ss")) & "  WHERE SN=" & sn
+        Dim rs As DataTable = mDao.ExecuteDataTable(strUpdate)
     End Sub
     Public Function GetRecord(ByVal TblName As String) As String
         Try
             Dim mDa As New Dao
-            Dim FindSpace As Integer = InStr(Now, " ", vbBinaryCompare)
-            Dim FindSpace1 As Integer = InStr(Now, " ", vbBinaryCompare)
-            Dim TheDate As String = Format(Mid(Now, 1, FindSpace1), "yyyy-MM-dd")
             Dim currMonth As String = Month(Now)
             If CUSTOMER_ID <> 0 Then
                 If TblName = "SMS_OUT" Then
