@@ -42,7 +42,7 @@ Module GlobalSub
         Dim DblAdv As Double = 0.0
         Dim DblBalDue As Double = 0.0
         Dim LngMI As Long = 0
-        Dim LngRIn(4), StrFirstName, StrTemp, StrSN As String
+        Dim LngRIn(4), StrTemp, StrSN As String
         Dim StrClass As String = ""
         Dim StrSub As String = ""
         Dim DblTotal As Double = 0.0
@@ -141,10 +141,7 @@ Module GlobalSub
                     DblFine1 = FineFD(LngCID, DblAdv, True, LngSN)
                 End If
             End If
-            Dim IsFirst As Boolean
-            Dim StrTemp As String
             Dim StrT, DblFree, DblFine As Double
-            Dim StrIDate As String
             DblFree = 0.0
             DblFine = 0.0
             StrT = 0.0
@@ -237,8 +234,7 @@ Module GlobalSub
                          "where Billings.Lock=0 and Billings.CID= " & LngID & " and Billings.Status in('Billing') and Billings.SN=" & LngSN & " order by Billings.tdate Asc"
             End If
             Dim bl As New BSUtility
-            Dim StrBSDate As String = bl.GetADToBS(Now)
-            Dim StrLastDate As String = StrBSDate
+            Dim StrLastDate As String = bl.GetADToBS(Now)
             Dim DtabL1 As DataTable = DaoL.ExecuteDataTable(Strsql)
             Dim NewDate As String = "0000/00/00"
             Dim DblFree As Double = 0.0
@@ -259,8 +255,7 @@ Module GlobalSub
                 DblFree = Row("Total")
             Next
             Dim StrFirstDate As String = Mid(NewDate, 1, 7) & "/" & CInt(bl.BSYear(Val(Left(NewDate, 4))).Month(Val(Mid(NewDate, 6, 2))))
-            Dim FSt As String = StrLastDate
-            Dim DiffinM As Double = bl.GetDateDiffInMonthForBS(FSt, StrFirstDate)
+            Dim DiffinM As Double = bl.GetDateDiffInMonthForBS(StrLastDate, StrFirstDate)
             Dim DiffinD As Integer
             If NewDate > StrLastDate Then
                 DiffinD = 0
@@ -287,8 +282,6 @@ Module GlobalSub
                         Fine = FPcnt
                         Exit For
                     ElseIf DiffinM > 0.0 And DiffinD < ToC Then
-                        Dim ModDiff As Integer
-                        ModDiff = DiffinD
                         Fine = FPcnt
                         Exit For
                     End If
@@ -385,8 +378,7 @@ Module GlobalSub
             End If
 
             Dim bl As New BSUtility
-            Dim StrBSDate As String = bl.GetADToBS(Now)
-            Dim StrLastDate As String = StrBSDate
+            Dim StrLastDate As String = bl.GetADToBS(Now)
             Dim DtabL1 As DataTable = DaoL.ExecuteDataTable(Strsql)
             Dim NewDate As String = "0000/00/00"
             Dim DblFree As Double = 0.0
@@ -426,8 +418,6 @@ Module GlobalSub
                 FPcnt = rowc("fPcnt").ToString
                 Fine = FPcnt
                 If DiffinD < ToC Then
-                    Dim ModDiff As Integer
-                    ModDiff = DiffinD
                     Fine = FPcnt
                     Exit For
                 End If
@@ -585,8 +575,6 @@ Module GlobalSub
     Public Function GetCurrentBalance(ByVal LngID As Long) As Double
         Try
             Dim DaoL As New Dao
-            Dim LngTID As Long = 0
-            Dim LngPTotal As Double = 0.0
             Dim DblTotal As Double = 0.0
             Dim StrSQL As String = "Exec sp_getbalance " & LngID
             Dim DtabLCrB As DataTable = DaoL.ExecuteDataTable(StrSQL)
@@ -724,7 +712,6 @@ Module GlobalSub
     End Function
     Public Function GetPerSMS(ByVal cus_ID) As Double
         Dim objDao As New Dao
-        Dim StrU As String = ""
         Try
             Dim StrQuery As String = "Select * from Customer Where ID=" & cus_ID & " order by ID"
             Dim DT1 As DataTable = objDao.ExecuteDataTable(StrQuery)
@@ -786,7 +773,6 @@ Module GlobalSub
             Dim StrMBExp As String = "0000.00.00"
             Dim StrINSExp As String = "0000.00.00"
             Dim StrInsComp, StrRepName, StrMobile1, StrBBExp As String
-            Dim StrSN As String
             Dim ObjDao As New NextDAO
             StrInsComp = "N/A"
             StrRepName = "N/A"
@@ -842,7 +828,6 @@ Module GlobalSub
                 Next
                 StrSMS = "आजको कारोबार" & vbCrLf & "नया सवारीबाट Rs. " & Format(RecNew, "0.00") & vbCrLf & "जम्मा आम्दानी Rs. " & Format(RecTot, "0.00") & "सवारी संख्या " & TotCount & " वटा" & vbCrLf & "कांटाबाट Rs. " & Format(BillTot, "0.00") & vbCrLf & "Date: " & Replace(NDate, "÷", "/") & vbCrLf & "-" & UCase(StrSender)
             Else
-                Dim StrTemp As String
                 Dim strsql As String
                 If IsKeyperson(StrMobile) Then
                     Strsql = "SELECT Tbl_Vehicle_MemberInfo.Vehicle_No,Tbl_Vehicle_MemberInfo.VnoEng,Tbl_Vehicle_MemberInfo.Mobile,Tbl_Vehicle_MemberInfo.RepEng, Tbl_ReceiptMemberAccident.Valid_Till, Tbl_ReceiptMemberAccident.InsDate, Tbl_ReceiptMemberAccident.InsCom,Tbl_ReceiptMemberAccident.BBDate FROM Tbl_Vehicle_MemberInfo INNER JOIN Tbl_ReceiptMemberAccident ON Tbl_Vehicle_MemberInfo.Vehicle_No = Tbl_ReceiptMemberAccident.Vehicle_No WHERE Tbl_Vehicle_MemberInfo.VnoEng='" & SqlText(StrVehicle) & "' ORDER BY Tbl_ReceiptMemberAccident.Valid_Till Desc"
@@ -1334,7 +1319,7 @@ Module GlobalSub
             Dim BSU As New BSUtility
             Dim DblDr, DblCr As Double
             Dim LngSNo As Long
-            Dim ArrName, StrAcName, StrEN1, StrEN2, StrEN3 As String
+            Dim StrAcName, StrEN1, StrEN2, StrEN3 As String
             Dim StrEName, StrENam As Long
             DblDr = 0
             DblCr = 0
@@ -1528,7 +1513,6 @@ Module GlobalSub
             ElseIf StrComm = "LST" And LngCode <> 0 Then
                 If IsMobileValidCAS(StrMobile, LngCode) = True Or IsKeyperson(StrMobile) = True Then
                     Dim DaoQ As New Dao
-                    Dim StrType As String
                     Dim LngLID As Integer = 0
                     Dim StrDate As String = ""
                     Dim StrSLNO As Long = 0
@@ -1546,9 +1530,7 @@ Module GlobalSub
                     DaoQ.ExecuteDataset("Update SMS_IN set Process_Status=1 Where ID=" & LngLID)
                 End If
             End If
-            Dim StrReturn As String
-            StrReturn = StrSMS
-            Return StrReturn
+            Return StrSMS
         Catch ex As Exception
             MsgBox(Err.Description, MsgBoxStyle.Critical)
             Return ""
@@ -1679,8 +1661,7 @@ Module GlobalSub
 
     End Function
     Public Sub PasteData()
-        Dim oXL As New Process
-        oXL = Process.Start("Excel", "")
+        Process.Start("Excel", "")
     End Sub
 
 End Module
