@@ -236,8 +236,6 @@ Public Class AcDetails
                     Next
                 End If
             Else
-                Dim StrGroup1 As Double
-                StrGroup1 = Val(Mid(TxtGroup.Text, 2))
                 StrSql = "Select * from KeyPerson Where Name like '%" & StrSearch & "%' and Customer_ID=" & CUSTOMER_ID & " order by Name"
                 TblTemp = DBase.ExecuteDataTable(StrSql)
                 LstMember.Items.Clear()
@@ -323,26 +321,26 @@ Public Class AcDetails
     ''' Replaces the messaging screen's recipient field with every listed number, joined by commas.
     ''' </summary>
     Private Sub CmdSubmit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdSubmit.Click
-        Dim strOldAc As String
-        Dim strCurAc As String
+        Dim strMobiles As String
+        Dim strMobile As String
         Dim i As Integer
-        strCurAc = ""
-        strOldAc = ""
+        strMobile = ""
+        strMobiles = ""
 
         Try
             For i = 0 To LstMember.Items.Count - 1
                 ' Column index 3 is the mobile number, which relies on every branch of CmdShow
                 ' adding its sub-items in the same order.
-                strCurAc = LstMember.Items(i).SubItems(3).Text
-                strOldAc = strOldAc & strCurAc & ","
+                strMobile = LstMember.Items(i).SubItems(3).Text
+                strMobiles = strMobiles & strMobile & ","
             Next
             ' Removes the trailing comma, so "9800000000," becomes "9800000000". With an empty
             ' list the length is -1, which Mid rejects, and the error is shown in the message box.
-            strOldAc = Mid(strOldAc, 1, Len(strOldAc) - 1)
+            strMobiles = Mid(strMobiles, 1, Len(strMobiles) - 1)
             ' Only when IsGetData is true are the numbers passed on and the form closed. Otherwise
             ' nothing is changed.
             If IsGetData Then
-                SMSService.TxtMobile.Text = strOldAc
+                SMSService.TxtMobile.Text = strMobiles
                 Me.Close()
             End If
         Catch ex As Exception
@@ -416,27 +414,27 @@ Public Class AcDetails
     ''' Adds the listed numbers to the recipient field instead of replacing its contents.
     ''' </summary>
     Private Sub CmdAppend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdAppend.Click
-        Dim strOldAc As String
-        Dim strCurAc As String
+        Dim strMobiles As String
+        Dim strMobile As String
         Dim i As Integer
-        strCurAc = ""
-        strOldAc = ""
+        strMobile = ""
+        strMobiles = ""
 
         Try
             For i = 0 To LstMember.Items.Count - 1
-                strCurAc = LstMember.Items(i).SubItems(3).Text
-                strOldAc = strOldAc & strCurAc & ","
+                strMobile = LstMember.Items(i).SubItems(3).Text
+                strMobiles = strMobiles & strMobile & ","
             Next
             ' The same trailing-comma trim as in CmdSubmit applies here, including the error on an
             ' empty list.
-            strOldAc = Mid(strOldAc, 1, Len(strOldAc) - 1)
+            strMobiles = Mid(strMobiles, 1, Len(strMobiles) - 1)
             If IsGetData Then
                 ' When the field is empty, the numbers are set without a leading comma and the
                 ' form stays open. The form closes only after appending to existing numbers.
                 If SMSService.TxtMobile.Text = "" Then
-                    SMSService.TxtMobile.Text = strOldAc
+                    SMSService.TxtMobile.Text = strMobiles
                 Else
-                    SMSService.TxtMobile.Text = SMSService.TxtMobile.Text & "," & strOldAc
+                    SMSService.TxtMobile.Text = SMSService.TxtMobile.Text & "," & strMobiles
                     Me.Close()
                 End If
             End If

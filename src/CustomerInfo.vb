@@ -18,10 +18,10 @@ Public Class CustomerInfo
             ' Locking the list keeps a click from replacing LngMCode and the fields while a new
             ' record is being entered.
             LstMember.Enabled = False
-            Dim CheckData As New Dao
+            Dim dataAccess As New Dao
             ' Shows the next ID as the highest existing ID plus one, padded to three digits
             ' (highest 41 gives "042"). The insert does not supply this ID.
-            LblCustomerID.Text = Format(ParseInt(CheckData.GetSingleResult("SELECT MAX(ID) FROM Customer")) + 1, "000")
+            LblCustomerID.Text = Format(ParseInt(dataAccess.GetSingleResult("SELECT MAX(ID) FROM Customer")) + 1, "000")
         Else
             CmdAdd.Text = "Add"
             CmdDelete.Text = "Delete"
@@ -157,8 +157,8 @@ Public Class CustomerInfo
     End Sub
 
     Private Sub CustomerInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Customerinfos As New Dao
-        LblCustomerID.Text = Format(ParseInt(Customerinfos.GetSingleResult("SELECT MAX(ID) FROM Customer")) + 1, "000")
+        Dim dataAccess As New Dao
+        LblCustomerID.Text = Format(ParseInt(dataAccess.GetSingleResult("SELECT MAX(ID) FROM Customer")) + 1, "000")
 
         ShowDetails(TxtSearch.Text)
     End Sub
@@ -166,9 +166,7 @@ Public Class CustomerInfo
     Private Sub LstMember_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LstMember.Click
         Dim ListValue As ListViewItem
         Dim StrDisable As String
-        Dim bytDisabled As Byte
         ListValue = LstMember.SelectedItems(0)
-        bytDisabled = 0
         LngMCode = Val(ListValue.Text)
         TxtMName.Text = ListValue.SubItems(1).Text
         TxtMAddress.Text = ListValue.SubItems(2).Text
@@ -177,10 +175,8 @@ Public Class CustomerInfo
         Txtpersms.Text = ListValue.SubItems(5).Text
         StrDisable = ListValue.SubItems(6).Text
         If StrDisable = "Disabled" Then
-            bytDisabled = 1
             ChDisable.Checked = True
         Else
-            bytDisabled = 0
             ChDisable.Checked = False
         End If
         ' An ID that reads as 0 gives no record to edit or delete.

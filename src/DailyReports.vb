@@ -55,23 +55,23 @@ Public Class DailyReports
 
             End If
 
-            Dim cmb As DataTable = Data.ExecuteDataTable(Sql)
+            Dim dt As DataTable = Data.ExecuteDataTable(Sql)
             ' Clearing first keeps a repeated Show from adding to the previous results.
             LstMember.Items.Clear()
             Dim Sl As Integer = 0
-            If cmb.Rows.Count > 0 Then
-                For Each e As DataRow In cmb.Rows
+            If dt.Rows.Count > 0 Then
+                For Each row As DataRow In dt.Rows
                     Sl = Sl + 1
-                    Dim Dates As String = e("Date").ToString()
-                    Dim Name As String = e("Name").ToString()
-                    Dim Mobile As String = e("Mobile").ToString()
-                    Dim Remarks As String = e("Remarks").ToString()
+                    Dim Dates As String = row("Date").ToString()
+                    Dim Name As String = row("Name").ToString()
+                    Dim Mobile As String = row("Mobile").ToString()
+                    Dim Remarks As String = row("Remarks").ToString()
                     ' Each row shows its amount rounded to two decimals, but Total adds the
                     ' unrounded value. For example, two rows of 0.004 each show 0.00, yet the
                     ' total shows 0.01.
-                    Dim Debit As Double = Format(Val(e("Debit").ToString()), "0.00")
+                    Dim Debit As Double = Format(Val(row("Debit").ToString()), "0.00")
 
-                    Total = Total + Val(e("Debit").ToString())
+                    Total = Total + Val(row("Debit").ToString())
                     Dim Lv As ListViewItem
                     Lv = LstMember.Items.Add(Sl)
                     Lv.SubItems.Add(Dates)
@@ -120,12 +120,12 @@ Public Class DailyReports
         Try
             Dim Data As New Dao
             Dim sql As String = "Select ID from CUSTOMER order by ID"
-            Dim Cmb As DataTable = Data.ExecuteDataTable(sql)
+            Dim dt As DataTable = Data.ExecuteDataTable(sql)
             TxtCustomerID.Items.Clear()
-            For Each ea As DataRow In Cmb.Rows
+            For Each row As DataRow In dt.Rows
                 ' Format "000" pads IDs to three digits, so 7 becomes "007". Longer IDs are left
                 ' as they are.
-                Dim ID As Integer = ea("ID").ToString()
+                Dim ID As Integer = row("ID").ToString()
                 TxtCustomerID.Items.Add(Format(ID, "000"))
             Next
         Catch ex As Exception
@@ -141,16 +141,16 @@ Public Class DailyReports
         Try
             Dim Data As New Dao
             Dim Sql As String = "Select Date from CUSTOMER_TRANSACTION order by date asc"
-            Dim Cmb As DataTable = Data.ExecuteDataTable(Sql)
+            Dim dt As DataTable = Data.ExecuteDataTable(Sql)
             ' The query sorts rows ascending, so the first row is the earliest date and the last
             ' row is the latest.
-            For Each ea As DataRow In Cmb.Rows
+            For Each row As DataRow In dt.Rows
                 If FirstLoad = False Then
-                    DateFrom = ea("Date")
-                    DateTo = ea("Date")
+                    DateFrom = row("Date")
+                    DateTo = row("Date")
                     FirstLoad = True
                 Else
-                    DateTo = ea("Date")
+                    DateTo = row("Date")
                 End If
             Next
             TxtDateFrom.Text = DateFrom

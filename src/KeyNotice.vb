@@ -100,14 +100,14 @@ Public Class KeyNotice
         Dim DtData As DataTable = ObjDao.ExecuteDataTable(strSQL)
         ListBox1.Items.Clear()
         For Each dtrow As DataRow In DtData.Rows
-            Dim Title As Integer
-            Dim Details As String
-            Title = dtrow("SN").ToString()
-            Details = dtrow("tDate").ToString()
+            Dim SN As Integer
+            Dim TDate As String
+            SN = dtrow("SN").ToString()
+            TDate = dtrow("tDate").ToString()
             ' SN is padded to four digits and followed by a space, so ListBox1_Click reads it back
             ' before the space and the date after it. For example, SN 7 gives "0007 " followed by
             ' the date.
-            ListBox1.Items.Add(Format(Title, "0000") & " " & Details)
+            ListBox1.Items.Add(Format(SN, "0000") & " " & TDate)
         Next
     End Sub
     ''' <summary>
@@ -117,7 +117,7 @@ Public Class KeyNotice
     Private Sub CmdDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdDelete.Click
         Dim ObjDao As New Dao
 
-        Dim Title As String
+        Dim Msg As String
         Dim style As MsgBoxStyle
         Dim response As MsgBoxResult
 
@@ -165,9 +165,9 @@ Public Class KeyNotice
                 ChActive.Enabled = False
             Else
                 Dim strSQL As String = "Delete from DMR Where SN=" & LngCode
-                Title = "Are you sure to delete record?"    ' Set title.
+                Msg = "Are you sure to delete record?"    ' Define message.
                 style = MsgBoxStyle.YesNo Or MsgBoxStyle.Question  ' Define buttons.
-                response = MsgBox(Title, style)
+                response = MsgBox(Msg, style)
 
                 If response = MsgBoxResult.Yes Then
                     ObjDao.ExecuteDataset(strSQL)

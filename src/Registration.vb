@@ -202,9 +202,9 @@ Public Class Registration
     Private Sub CmdMDelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMDelete.Click
         Dim dao As New Dao
         Dim strsql As String
-        Dim ngcode As Long
-        ngcode = Val(Split(ListBox1.Text.ToString, " ")(0))
-        If ngcode = 0 Then
+        Dim LngGCode As Long
+        LngGCode = Val(Split(ListBox1.Text.ToString, " ")(0))
+        If LngGCode = 0 Then
             MsgBox("Select SMS Group from the list.", MsgBoxStyle.Critical)
             Exit Sub
         ElseIf TxtMName.Text = "" Then
@@ -224,7 +224,7 @@ Public Class Registration
             If CmdMDelete.Text = "&Save" Then
                 Dim Sno As Integer
                 Sno = ParseInt(dao.GetSingleResult("SELECT MAX(SN) FROM Member")) + 1
-                strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & ngcode & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & _
+                strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & LngGCode & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & _
                 Replace(TxtMAddress.Text.ToString, "'", "''") & "','" & Replace(TxtMMobile.Text.ToString, "'", "''") & "')"
                 dao.ExecuteDataset(strsql)
                 ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)

@@ -217,12 +217,10 @@ Public Class SMSService
         Else
         End If
     End Sub
-    Public Sub SaveToDb(ByVal mobileNumberss As String, ByVal msg As String)
+    Public Sub SaveToDb(ByVal mobileNumbers As String, ByVal msg As String)
         Try
             Dim ap As New Dao
-            Dim mobileNumbers As String
-            mobileNumbers = TxtMobile.Text
-            Dim arr() As String = mobileNumberss.Split(",")
+            Dim arr() As String = mobileNumbers.Split(",")
             Dim i As Integer = 0
             Dim now_time As String
             ' Now is turned into a string once, so every row from one call gets the same Sent_Date
@@ -276,11 +274,8 @@ Public Class SMSService
     Private Sub TxtMessage_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtMessage.TextChanged
         ' Any error while counting is ignored, so typing is never interrupted by a message box.
         On Error Resume Next
-        Dim IsUnicode As Boolean = False
         Dim newst As String = TxtMessage.Text & "-" & StrSender
-        Dim TestMobile As String = "9800000000"
-        Dim IsUnicodeCharacters As Boolean = ContainsUnicodeCharacter(newst)
-        If IsUnicodeCharacters = True Then IsUnicode = True
+        Dim IsUnicode As Boolean = ContainsUnicodeCharacter(newst)
         ' A message part holds 160 plain characters, or 70 when any character needs Unicode.
         Dim IntLimit As Integer = IIf(IsUnicode, 70, 160)
         ' The length counts the message, one separator character and StrSender, matching newst

@@ -23,7 +23,6 @@ Public Class SMSStatement
         Try
             Dim L_Dao As Dao = New Dao
             Dim L_Str As String
-            Dim L_Fg As Boolean = False
 
             ' Outgoing rows belong to a customer through Customer_ID, and incoming rows through
             ' Office_Code.
@@ -205,7 +204,7 @@ Public Class SMSStatement
     ''' </summary>
     Private Sub CmdExport_Click(sender As Object, e As EventArgs) Handles CmdExport.Click
         Try
-            Dim SB As String = ""
+            Dim L_Row As String = ""
             Dim L_ClipBoard As String = ""
             Dim L_Head As String
 
@@ -214,19 +213,19 @@ Public Class SMSStatement
             ' The inner loop reads one subitem per column. Rows from ShowData have five subitems,
             ' matching the five columns from MakeColumn.
             For i = 0 To LstMember.Items.Count - 1
-                SB = LstMember.Items(i).SubItems(0).Text
+                L_Row = LstMember.Items(i).SubItems(0).Text
                 For a = 1 To LstMember.Columns.Count - 1
                     ' CRLF pairs are replaced before lone CRs and LFs, so a pair becomes one space
                     ' rather than two. This keeps a multi-line message on one pasted line.
-                    SB = SB & Chr(9) & Replace(Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
+                    L_Row = L_Row & Chr(9) & Replace(Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
                 Next
                 ' The flag stops a line break from going before the first row. With no rows, only
                 ' the title and header lines are copied.
                 If flHead = False Then
-                    L_ClipBoard = SB
+                    L_ClipBoard = L_Row
                     flHead = True
                 Else
-                    L_ClipBoard = L_ClipBoard & vbCrLf & SB
+                    L_ClipBoard = L_ClipBoard & vbCrLf & L_Row
                 End If
             Next
 

@@ -16,7 +16,7 @@ Public Class Summary
                             " Left Join (Select CUSTOMER_ID,SUM(SMS_COUNT) as SMSCount,SUM(DEBIT) as Recharge,SUM(Credit) as Consumed from CUSTOMER_TRANSACTION Group by CUSTOMER_ID) R on s.ID=r.CUSTOMER_ID Left Join (Select Customer_ID,Disable from USERS) U on s.ID=u.CUSTOMER_ID order by s.ID"
 
             Dim dt As DataTable = objDao.ExecuteDataTable(sql)
-            Dim CustomerCount, Total_PreBalance, Total_Consumed_Rs As Double
+            Dim Total_Recharge, Total_Balance, Total_Consumed_Rs As Double
             Dim Total_SMS_Count As Long
 
             LstMember.Items.Clear()
@@ -33,12 +33,10 @@ Public Class Summary
                 Dim Left As Double = Format(dr("BalDue"), "0.00")
                 Dim Disable As Byte = dr("Disable") '0 Enable 1 Disable
 
-                ' CustomerCount holds the recharge total, not a count. It fills the Recharge
-                ' column of the TOTAL row, and Total_PreBalance fills the Balance column.
-                CustomerCount = CustomerCount + PreBal
+                Total_Recharge = Total_Recharge + PreBal
                 Total_Consumed_Rs = Total_Consumed_Rs + Consumed_Rs
                 Total_SMS_Count = Total_SMS_Count + SMSCount
-                Total_PreBalance = Total_PreBalance + Left
+                Total_Balance = Total_Balance + Left
 
                 Dim li As ListViewItem = LstMember.Items.Add(intID)
                 li.SubItems.Add(strName)
@@ -66,10 +64,10 @@ Public Class Summary
             ' its recharge.
             Dim CurrConsumed As Double = Format(CurrSMSCount * 0, "0.00")
             Dim CurrBal As Double = Format(CurrPreBal - CurrConsumed, "0.00")
-            CustomerCount = CustomerCount + CurrPreBal
+            Total_Recharge = Total_Recharge + CurrPreBal
             Total_Consumed_Rs = Total_Consumed_Rs + CurrConsumed
             Total_SMS_Count = Total_SMS_Count + CurrSMSCount
-            Total_PreBalance = Total_PreBalance + CurrBal
+            Total_Balance = Total_Balance + CurrBal
 
             Dim li1 As ListViewItem = LstMember.Items.Add(" ")
             li1.SubItems.Add("Current User Status")
@@ -82,10 +80,10 @@ Public Class Summary
             Dim lnew As ListViewItem = LstMember.Items.Add(" ")
             lnew.SubItems.Add("TOTAL")
             lnew.SubItems.Add(" ")
-            lnew.SubItems.Add(Format(CustomerCount, "0.00"))
+            lnew.SubItems.Add(Format(Total_Recharge, "0.00"))
             lnew.SubItems.Add(Total_SMS_Count)
             lnew.SubItems.Add(Format(Total_Consumed_Rs, "0.00"))
-            lnew.SubItems.Add(Format(Total_PreBalance, "0.00"))
+            lnew.SubItems.Add(Format(Total_Balance, "0.00"))
             lnew.BackColor = Drawing.Color.Blue
 
         Catch ex As Exception
@@ -95,16 +93,16 @@ Public Class Summary
     Public Function GetPreBalance(ByVal CID As Long) As Double
         Try
             Dim objDao As New Dao
-            Dim SMSCount As Double = 0
+            Dim PreBalance As Double = 0
             Dim sql As String = "Select Sum(Debit) as Dr,Sum(Credit) as Cr from CUSTOMER_TRANSACTION Where CUSTOMER_ID=" & CID
 
             Dim dt As DataTable = objDao.ExecuteDataTable(sql)
             For Each dr As DataRow In dt.Rows
 
                 ' A NULL sum, as with no transactions or no credits yet, counts as 0.
-                SMSCount = Val(dr("Dr").ToString()) - Val(dr("CR").ToString())
+                PreBalance = Val(dr("Dr").ToString()) - Val(dr("CR").ToString())
             Next
-            Return SMSCount
+            Return PreBalance
         Catch ex As Exception
             Return 0
         End Try

@@ -82,13 +82,13 @@ Public Class Transaction
     Sub ShowDetails(Cus_ID As Long)
         Try
             Dim SQL As String
-            Dim DR As DataTable
+            Dim Rs As DataTable
             Dim lst As ListViewItem
             Dim AdapData As New Dao
             SQL = "Select * from CUSTOMER_TRANSACTION Where CUSTOMER_ID=" & Cus_ID & " order by ID Asc"
-            DR = AdapData.ExecuteDataTable((SQL))
+            Rs = AdapData.ExecuteDataTable(SQL)
             LstMember.Items.Clear()
-            For Each DRow As DataRow In DR.Rows
+            For Each DRow As DataRow In Rs.Rows
                 Dim ID As Long = DRow("ID").ToString
                 Dim Datex As String = DRow("Date").ToString
                 Dim SMS_COUNT As Integer = DRow("SMS_COUNT").ToString
@@ -138,15 +138,15 @@ Public Class Transaction
             ' The new ID is computed first because the SMS_OUT update stamps it into RNO.
             Dim ID As Integer = ParseInt(Adpx.GetSingleResult("SELECT MAX(ID) FROM Customer_Transaction")) + 1
             Dim Sql As String = "Insert into Customer_Transaction(ID,Date,SMS_Count,Debit,Credit,Customer_ID,Remarks) Values (" & ID & ",'" & Replace(DateX, "'", "''") & "'," & Str(SMS_CONSUMED) & "," & Str(SMS_AMOUNT) & "," & Str(SMS_AMOUNT_CONSUMED) & "," & Val(TxtCustomerID.Text) & ",'" & Replace(REMARKS, "'", "''") & "')"
-            Dim Res As DataSet = Adpx.ExecuteDataset(Sql)
+            Adpx.ExecuteDataset(Sql)
 
             ' Must run after the insert; once stamped, these messages are no longer counted as
             ' consumed.
             Dim SQL2 As String = "Update SMS_OUT set RNO=" & ID & " Where SENT_STATUS=1 and (RNO is null or RNO=0) and Customer_ID=" & Val(TxtCustomerID.Text)
-            Dim Res2 As DataSet = Adpx.ExecuteDataset(SQL2)
+            Adpx.ExecuteDataset(SQL2)
 
             Dim SQL3 As String = "Update USERS set Disable=0 Where Customer_ID=" & Val(TxtCustomerID.Text)
-            Dim Res3 As DataSet = Adpx.ExecuteDataset(SQL3)
+            Adpx.ExecuteDataset(SQL3)
 
             ' Reloads the consumed and balance boxes with the ledger, so a second recharge bills
             ' nothing twice.
