@@ -161,7 +161,7 @@ Public Class Dao
         Return result
     End Function
     ''' <summary>
-    ''' Revome ;--'
+    ''' Removes ; -- and '
     ''' </summary>
     Public Function FilterQuote(ByVal str As String) As String
         If Not String.IsNullOrEmpty(str) Then
@@ -274,11 +274,11 @@ Public Class Dao
     ''' </summary>
     Public Sub AppendServiceDescription(ByRef dt As DataTable, Optional ByVal colName As String = "ContractServices")
         dt.Columns.Add(colName)
-        Dim sSeviceCallIDs As String = "0"
+        Dim sServiceCallIDs As String = "0"
         For Each dr As DataRow In dt.Rows
-            sSeviceCallIDs = sSeviceCallIDs & "," & dr("ServiceCallID").ToString
+            sServiceCallIDs = sServiceCallIDs & "," & dr("ServiceCallID").ToString
         Next
-        Dim sql As String = "SELECT DISTINCT ServiceCallID, ServiceDesc FROM ServiceCallServiceTypes WHERE ServiceCallID IN (" & sSeviceCallIDs & ")"
+        Dim sql As String = "SELECT DISTINCT ServiceCallID, ServiceDesc FROM ServiceCallServiceTypes WHERE ServiceCallID IN (" & sServiceCallIDs & ")"
         Dim dtRef As DataTable = ExecuteDataTable(sql)
         ''Loop trough rows and set values
         For Each dr As DataRow In dt.Rows

@@ -11,9 +11,9 @@ Public Class NextDAO
             Dim dataAccess As New Dao
             Dim DB As String = ""
             If (CUSTOMER_ID <> 0) Then
-                Dim dbSet As String = "SELECT Server_Name,Database_Name FROM Database_Setting Where Customer_ID=" & CUSTOMER_ID
-                Dim dtDB As DataTable = dataAccess.ExecuteDataTable(dbSet)
-                If (Val(dtDB.Rows.Count) > 0) Then
+                Dim sqlSetting As String = "SELECT Server_Name,Database_Name FROM Database_Setting Where Customer_ID=" & CUSTOMER_ID
+                Dim dtDB As DataTable = dataAccess.ExecuteDataTable(sqlSetting)
+                If (dtDB.Rows.Count > 0) Then
                     For Each dr As DataRow In dtDB.Rows
                         If StrSoftType = "School" Then
                             DB = dr("Server_Name").ToString
@@ -24,7 +24,7 @@ Public Class NextDAO
 
                     Next
                 End If
-                Init(DB.ToString)
+                Init(DB)
             End If
         Catch ex As Exception
             Throw
@@ -215,16 +215,16 @@ Public Class NextDAO
         Try
             Me.OpenConnection()
 
-            Dim cmb As OleDbCommand = Connection.CreateCommand
+            Dim cmd As OleDbCommand = Connection.CreateCommand
 
             tran = Connection.BeginTransaction(IsolationLevel.ReadCommitted)
 
-            cmb.Connection = Connection
-            cmb.Transaction = tran
+            cmd.Connection = Connection
+            cmd.Transaction = tran
 
             For Each str In strSqls
-                cmb.CommandText = str
-                cmb.ExecuteNonQuery()
+                cmd.CommandText = str
+                cmd.ExecuteNonQuery()
             Next
 
             tran.Commit()
