@@ -93,7 +93,7 @@ Public Class AcDetails
                     StrSql = "SELECT VnoEng,Mobile,RepEng from Tbl_Vehicle_MemberInfo order by VnoEng"
                     TblTemp = NDBase.ExecuteDataTable(StrSql)
                     LstMember.Items.Clear()
-                    If Val(TblTemp.Rows.Count) > 0 Then
+                    If TblTemp.Rows.Count > 0 Then
                         For Each dRow As DataRow In TblTemp.Rows
                             If (Mid(dRow.Item("Mobile").ToString, 1, 2) = "98" Or Mid(dRow.Item("Mobile").ToString, 1, 2) = "97") And Len(dRow.Item("Mobile").ToString) = 10 Then
                                 i += 1
@@ -133,8 +133,8 @@ Public Class AcDetails
                     Dim lngTID, lngCatCode As Long
                     ' Both lookups return 0 when no row matches, for example for "<All>" or empty
                     ' text. That 0 selects the query branch without that filter.
-                    lngTID = GetTCode(TxtFilter.Text.ToString)
-                    lngCatCode = GetCatCode(TxtFilter1.Text.ToString)
+                    lngTID = GetTCode(TxtFilter.Text)
+                    lngCatCode = GetCatCode(TxtFilter1.Text)
                     If lngTID = 0 Then
                         If lngCatCode = 0 Then
                             StrSql = "Select Firm,Owner,FAddress,FTel from Membership Where firm like '%" & StrSearch & "%' or Owner like '%" & StrSearch & "%' order by Firm"

@@ -254,7 +254,7 @@ Module GlobalSub
                 End If
                 DblFree = Row("Total")
             Next
-            Dim StrFirstDate As String = Mid(NewDate, 1, 7) & "/" & CInt(bl.BSYear(Val(Left(NewDate, 4))).Month(Val(Mid(NewDate, 6, 2))))
+            Dim StrFirstDate As String = Mid(NewDate, 1, 7) & "/" & bl.BSYear(Val(Left(NewDate, 4))).Month(Val(Mid(NewDate, 6, 2)))
             Dim DiffinM As Double = bl.GetDateDiffInMonthForBS(StrLastDate, StrFirstDate)
             Dim DiffinD As Integer
             If NewDate > StrLastDate Then
@@ -931,7 +931,7 @@ Module GlobalSub
             Dim StrSMS As String = ""
             Dim DaoL As New NextDAO
             Dim Bl As New BSUtility
-            Dim StrBsDate As String = Bl.GetADToBS(Date.Now.ToString)
+            Dim StrBsDate As String = Bl.GetADToBS(Date.Now)
             Dim DblTotal, DblPaid As Double
             DblTotal = 0
             DblPaid = 0
@@ -966,7 +966,7 @@ Module GlobalSub
                     StrSMS = ""
                     Return StrSMS
                 End If
-                Dim strdate As String = Replace(Bl.GetADToBS(Date.Now.ToString), "/", "÷")
+                Dim strdate As String = Replace(Bl.GetADToBS(Date.Now), "/", "÷")
                 Dim StrFDate, StrTDate As String
                 Dim LngInMM As String = Mid(strdate, 6, 2)
                 If LngInMM >= 4 And LngInMM <= 12 Then

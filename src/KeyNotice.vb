@@ -15,7 +15,7 @@ Public Class KeyNotice
             ChActive.Checked = False
             Dim objBS As BSUtility = New BSUtility
             ' A new notice is always dated today in the same form shown on load.
-            TxtDate.Text = objBS.GetADToBS(Date.Now.ToString())
+            TxtDate.Text = objBS.GetADToBS(Date.Now)
 
         Else
             CmdAdd.Text = "Add"
@@ -51,8 +51,8 @@ Public Class KeyNotice
     End Sub
 
     Private Sub ListBox1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ListBox1.Click
-        LngCode = CInt(Val(Split(ListBox1.Text.ToString, " ")(0)))
-        TxtDate.Text = Mid(ListBox1.Text.ToString, InStr(ListBox1.Text.ToString, " ") + 1)
+        LngCode = Val(Split(ListBox1.Text, " ")(0))
+        TxtDate.Text = Mid(ListBox1.Text, InStr(ListBox1.Text, " ") + 1)
         ShowDetails(LngCode)
         ' Comparing an Integer with Nothing means comparing with 0. A click on an empty area gives
         ' "", Val yields 0, and Edit/Delete stay disabled.
@@ -88,7 +88,7 @@ Public Class KeyNotice
     End Sub
     Private Sub KeyNotice_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim objBS As BSUtility = New BSUtility
-        TxtDate.Text = objBS.GetADToBS(Date.Now.ToString())
+        TxtDate.Text = objBS.GetADToBS(Date.Now)
         LoadData()
     End Sub
     Sub LoadData()
@@ -136,7 +136,7 @@ Public Class KeyNotice
                 FlgActive = IIf(ChActive.Checked = True, 1, 0)
                 ' Single quotes are doubled so text containing an apostrophe does not end the SQL
                 ' string literal early.
-                Dim StrSave As String = "Insert into DMR(SN,tDate,Details,Active,Customer_ID) values(" & SN & ",'" & TxtDate.Text.Replace("'", "''") & "','" & TxtDetails.Text.ToString.Replace("'", "''") & "'," & FlgActive & "," & CUSTOMER_ID & ")"
+                Dim StrSave As String = "Insert into DMR(SN,tDate,Details,Active,Customer_ID) values(" & SN & ",'" & TxtDate.Text.Replace("'", "''") & "','" & TxtDetails.Text.Replace("'", "''") & "'," & FlgActive & "," & CUSTOMER_ID & ")"
                 ObjDao.ExecuteDataset(StrSave)
                 LoadData()
                 CmdAdd.Text = "Add"
@@ -149,7 +149,7 @@ Public Class KeyNotice
             ElseIf CmdDelete.Text = "Update" Then
                 Dim FlgActive As Integer
                 FlgActive = IIf(ChActive.Checked = True, 1, 0)
-                Dim StrUpdate As String = "Update DMR set tDate='" & TxtDate.Text.Replace("'", "''") & "',Details='" & TxtDetails.Text.ToString.Replace("'", "''") & "',Active=" & FlgActive & " Where SN=" & LngCode
+                Dim StrUpdate As String = "Update DMR set tDate='" & TxtDate.Text.Replace("'", "''") & "',Details='" & TxtDetails.Text.Replace("'", "''") & "',Active=" & FlgActive & " Where SN=" & LngCode
                 ObjDao.ExecuteDataset(StrUpdate)
                 ' Reloading the list clears the selection, so Edit and Delete stay disabled until
                 ' another item is clicked.

@@ -89,10 +89,10 @@ Public Class KeyPerson
                     SN = ParseInt(ObjDao.GetSingleResult("SELECT MAX(SN) FROM KeyPerson")) + 1
                     ' Single quotes are doubled for the SQL literals, so "it's" is stored from
                     ' "it''s".
-                    Query = "Insert into KeyPerson(SN,Name,Address,Mobile,Customer_ID,SendNotice) values(" & SN & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & Replace(TxtMAddress.Text.ToString, "'", "''") & "','" & Replace(TxtMMobile.Text.ToString, "'", "''") & "'," & CUSTOMER_ID & "," & notify & ")"
+                    Query = "Insert into KeyPerson(SN,Name,Address,Mobile,Customer_ID,SendNotice) values(" & SN & ",'" & Replace(TxtMName.Text, "'", "''") & "','" & Replace(TxtMAddress.Text, "'", "''") & "','" & Replace(TxtMMobile.Text, "'", "''") & "'," & CUSTOMER_ID & "," & notify & ")"
                     ObjDao.ExecuteDataset(Query)
                     ' Reloading with the current search text keeps the user's filter after saving.
-                    ShowList(TxtSearch.Text.ToString)
+                    ShowList(TxtSearch.Text)
                     CmdMAdd.Text = "&Add"
                     CmdMDelete.Text = "&Delete"
                     CmdMDelete.Enabled = False
@@ -104,9 +104,9 @@ Public Class KeyPerson
                 ElseIf CmdMDelete.Text = "&Update" Then
                     ' SN alone identifies the row because it is unique across customers; LngCode
                     ' comes from the last row clicked in the list.
-                    Query = "Update KeyPerson set Name='" & Replace(TxtMName.Text.ToString, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "',SendNotice=" & notify & " Where SN=" & LngCode
+                    Query = "Update KeyPerson set Name='" & Replace(TxtMName.Text, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "',SendNotice=" & notify & " Where SN=" & LngCode
                     ObjDao.ExecuteDataset(Query)
-                    ShowList(TxtSearch.Text.ToString)
+                    ShowList(TxtSearch.Text)
                     CmdMEdit.Text = "&Edit"
                     CmdMDelete.Text = "&Delete"
                     CmdMAdd.Enabled = True
@@ -120,7 +120,7 @@ Public Class KeyPerson
                     If MsgBox("Are you to delete the record?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                         Query = "Delete from KeyPerson Where SN=" & LngCode
                         ObjDao.ExecuteDataset(Query)
-                        ShowList(TxtSearch.Text.ToString)
+                        ShowList(TxtSearch.Text)
                         CmdMDelete.Enabled = False
                         CmdMEdit.Enabled = False
                     End If
@@ -140,7 +140,7 @@ Public Class KeyPerson
         TxtMName.Text = Ini.SubItems(1).Text
         TxtMAddress.Text = Ini.SubItems(2).Text
         TxtMMobile.Text = Ini.SubItems(3).Text
-        Dim notify As String = Ini.SubItems(4).Text.ToString
+        Dim notify As String = Ini.SubItems(4).Text
 
         ' Only a stored value of 1 ticks the box; any other value leaves it clear.
         If Val(notify) = 1 Then
@@ -190,11 +190,11 @@ Public Class KeyPerson
     End Sub
 
     Private Sub KeyPerson_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Call ShowList(TxtSearch.Text.ToString)
+        Call ShowList(TxtSearch.Text)
     End Sub
 
     Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
-        Call ShowList(TxtSearch.Text.ToString)
+        Call ShowList(TxtSearch.Text)
     End Sub
 
     Private Sub LstMember_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles LstMember.SelectedIndexChanged

@@ -66,7 +66,7 @@ Public Class Registration
             If CmdDelete.Text = "Save" Then
                 Dim SN As Integer
                 SN = ParseInt(dao.GetSingleResult("SELECT MAX(SN) FROM MemberCAT")) + 1
-                strsql = "Insert into MemberCat(SN,Name,Customer_ID) values(" & SN & ",'" & Replace(TxtCategory.Text.ToString, "'", "''") & "'," & CUSTOMER_ID & ")"
+                strsql = "Insert into MemberCat(SN,Name,Customer_ID) values(" & SN & ",'" & Replace(TxtCategory.Text, "'", "''") & "'," & CUSTOMER_ID & ")"
                 dao.ExecuteDataset(strsql)
                 LoadData()
                 CmdAdd.Text = "Add"
@@ -75,7 +75,7 @@ Public Class Registration
                 ListBox1.Enabled = True
                 TxtCategory.Enabled = False
             ElseIf CmdDelete.Text = "Update" Then
-                strsql = "Update MemberCat set Name='" & Replace(TxtCategory.Text.ToString, "'", "''") & "' Where SN=" & Val(Split(ListBox1.Text, " ")(0))
+                strsql = "Update MemberCat set Name='" & Replace(TxtCategory.Text, "'", "''") & "' Where SN=" & Val(Split(ListBox1.Text, " ")(0))
                 dao.ExecuteDataset(strsql)
                 LoadData()
                 CmdEdit.Text = "Edit"
@@ -100,9 +100,9 @@ Public Class Registration
     End Sub
 
     Private Sub ListBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.Click
-        LngcCode = Val(Split(ListBox1.Text.ToString, " ")(0))
-        TxtCategory.Text = Mid(ListBox1.Text.ToString, InStr(ListBox1.Text.ToString, " ") + 1)
-        ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
+        LngcCode = Val(Split(ListBox1.Text, " ")(0))
+        TxtCategory.Text = Mid(ListBox1.Text, InStr(ListBox1.Text, " ") + 1)
+        ShowDetails(Val(Split(ListBox1.Text, " ")(0)), TxtSearch.Text)
         If LngcCode <> 0 Then
             CmdEdit.Enabled = True
             CmdDelete.Enabled = True
@@ -148,7 +148,7 @@ Public Class Registration
     End Sub
 
     Private Sub TxtSearch_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TxtSearch.TextChanged
-        ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
+        ShowDetails(Val(Split(ListBox1.Text, " ")(0)), TxtSearch.Text)
     End Sub
 
     Private Sub CmdMAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CmdMAdd.Click
@@ -203,7 +203,7 @@ Public Class Registration
         Dim dao As New Dao
         Dim strsql As String
         Dim LngGCode As Long
-        LngGCode = Val(Split(ListBox1.Text.ToString, " ")(0))
+        LngGCode = Val(Split(ListBox1.Text, " ")(0))
         If LngGCode = 0 Then
             MsgBox("Select SMS Group from the list.", MsgBoxStyle.Critical)
             Exit Sub
@@ -224,10 +224,10 @@ Public Class Registration
             If CmdMDelete.Text = "&Save" Then
                 Dim Sno As Integer
                 Sno = ParseInt(dao.GetSingleResult("SELECT MAX(SN) FROM Member")) + 1
-                strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & LngGCode & ",'" & Replace(TxtMName.Text.ToString, "'", "''") & "','" & _
-                Replace(TxtMAddress.Text.ToString, "'", "''") & "','" & Replace(TxtMMobile.Text.ToString, "'", "''") & "')"
+                strsql = "Insert into Member(SN,Mid,MName,Address,Mobile) values(" & Sno & "," & LngGCode & ",'" & Replace(TxtMName.Text, "'", "''") & "','" & _
+                Replace(TxtMAddress.Text, "'", "''") & "','" & Replace(TxtMMobile.Text, "'", "''") & "')"
                 dao.ExecuteDataset(strsql)
-                ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
+                ShowDetails(Val(Split(ListBox1.Text, " ")(0)), TxtSearch.Text)
                 CmdMAdd.Text = "&Add"
                 CmdMDelete.Text = "&Delete"
                 CmdMDelete.Enabled = False
@@ -240,9 +240,9 @@ Public Class Registration
                     MsgBox("Select Item to to update.", MsgBoxStyle.Critical)
                     Exit Sub
                 Else
-                    strsql = "Update Member set MName='" & Replace(TxtMName.Text.ToString, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "' Where SN=" & LngMCode
+                    strsql = "Update Member set MName='" & Replace(TxtMName.Text, "'", "''") & "',Address='" & Replace(TxtMAddress.Text, "'", "''") & "',Mobile='" & Replace(TxtMMobile.Text, "'", "''") & "' Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Split(ListBox1.Text, " ")(0)), TxtSearch.Text)
                     CmdMEdit.Text = "&Edit"
                     CmdMDelete.Text = "&Delete"
                     CmdMAdd.Enabled = True
@@ -259,7 +259,7 @@ Public Class Registration
                 Else
                     strsql = "Delete from Member Where SN=" & LngMCode
                     dao.ExecuteDataset(strsql)
-                    ShowDetails(Val(Split(ListBox1.Text.ToString, " ")(0)), TxtSearch.Text.ToString)
+                    ShowDetails(Val(Split(ListBox1.Text, " ")(0)), TxtSearch.Text)
                     CmdMDelete.Enabled = False
                     CmdMAdd.Enabled = True
                     CmdMEdit.Enabled = False

@@ -560,7 +560,7 @@ Public Class SMSService
                 ' Spaces are removed and each CRLF becomes a comma, so one number per line turns
                 ' into the comma list SaveToDb splits. A final line break leaves a trailing comma.
                 ' Lines ending in LF alone are not joined.
-                TxtMobile.Text = Replace(Replace(texts.ToString(), " ", ""), vbCrLf, ",")
+                TxtMobile.Text = Replace(Replace(texts, " ", ""), vbCrLf, ",")
 
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)

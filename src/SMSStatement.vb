@@ -85,64 +85,64 @@ Public Class SMSStatement
                         ' the yyyy-MM part of a yyyy-MM-dd date, so all days of one month fall
                         ' into one row.
                         L_Str = "Select left(Cast(Received_Date as Date),7) as tDate,'' as Mobile_Number,Count(Office_Code) as SMS_Message,'' as Status from SMS_IN " _
-                    & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by left(Cast(Received_Date as Date),7) order by left(Cast(Received_Date as Date),7) asc"
+                    & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' Group by left(Cast(Received_Date as Date),7) order by left(Cast(Received_Date as Date),7) asc"
                     ElseIf TxtGroup.Text = "Mobile_Number" Then
                         L_Str = "Select '' as tDate,Mobile_Number,Count(Office_Code) as SMS_Message,'' as Status from SMS_IN " _
-                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by Mobile_Number order by Mobile_Number asc"
+                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' Group by Mobile_Number order by Mobile_Number asc"
                     ElseIf TxtGroup.Text = "Days" Then
                         L_Str = "Select Cast(Received_Date as Date) as tDate,'' as Mobile_Number,Count(Office_Code) as SMS_Message,'' as Status from SMS_IN " _
-                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by Cast(Received_Date as Date) order by Cast(Received_Date as Date) asc"
+                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' Group by Cast(Received_Date as Date) order by Cast(Received_Date as Date) asc"
                     Else
                         ' Both date bounds are compared after the time is cast away, so the range
                         ' includes the whole of the first and last day.
                         L_Str = "Select ID,Cast(Received_Date as Date) as tDate,Mobile_Number,SMS_Message,Request as Status from SMS_IN " _
-                       & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Order by Cast(Received_Date as Date)"
+                       & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' Order by Cast(Received_Date as Date)"
                     End If
                 Else
                     If TxtGroup.Text = "Month" Then
                         ' For outgoing groups, Status carries the summed credit_consumed of the
                         ' group.
                         L_Str = "Select left(Cast(Sent_Date as Date),7) as tDate,'' as Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                    & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by left(Cast(Sent_Date as Date),7) Order by left(Cast(Sent_Date as Date),7) asc"
+                    & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' Group by left(Cast(Sent_Date as Date),7) Order by left(Cast(Sent_Date as Date),7) asc"
                     ElseIf TxtGroup.Text = "Mobile_Number" Then
                         L_Str = "Select '' as tDate,Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by Mobile_Number order by Mobile_Number asc"
+                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' Group by Mobile_Number order by Mobile_Number asc"
                     ElseIf TxtGroup.Text = "Days" Then
                         L_Str = "Select Cast(Sent_Date as Date) as tDate,'' as Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Group by Cast(Sent_Date as Date) order by Cast(Sent_Date as Date) asc"
+                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' Group by Cast(Sent_Date as Date) order by Cast(Sent_Date as Date) asc"
                     Else
                         L_Str = "Select ID,Cast(Sent_Date as Date) as tDate,Mobile_Number,SMS_Message,Credit_Consumed as Status from SMS_OUT " _
-                       & "Where CAst(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and CAst(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' Order by CAst(Sent_Date as Date)"
+                       & "Where CAst(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and CAst(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' Order by CAst(Sent_Date as Date)"
                     End If
                 End If
             Else
                 If SMS_IN.Checked = True Then
                     If TxtGroup.Text = "Month" Then
                         L_Str = "Select left(Cast(Received_Date as Date),7) as tDate,'' as Mobile_Number,Count(Office_Code) as SMS_Message,SUM(credit_consumed) as Status from SMS_IN " _
-                    & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Office_Code=" & CUSTOMER_ID & " Group by left(Cast(Received_Date as Date),7) order by left(Cast(Received_Date as Date),7) asc"
+                    & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' and Office_Code=" & CUSTOMER_ID & " Group by left(Cast(Received_Date as Date),7) order by left(Cast(Received_Date as Date),7) asc"
                     ElseIf TxtGroup.Text = "Mobile_Number" Then
                         L_Str = "Select '' as tDate,Mobile_Number,Count(Office_Code) as SMS_Message,SUM(credit_consumed) as Status from SMS_IN " _
-                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Office_Code=" & CUSTOMER_ID & " Group by Mobile_Number order by Mobile_Number asc"
+                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' and Office_Code=" & CUSTOMER_ID & " Group by Mobile_Number order by Mobile_Number asc"
                     ElseIf TxtGroup.Text = "Days" Then
                         L_Str = "Select Cast(Received_Date as Date) as tDate,'' as Mobile_Number,Count(Office_Code) as SMS_Message,SUM(credit_consumed) as Status from SMS_IN " _
-                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Office_Code=" & CUSTOMER_ID & " Group by Cast(Received_Date as Date) order by Cast(Received_Date as Date) asc"
+                        & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "' and Office_Code=" & CUSTOMER_ID & " Group by Cast(Received_Date as Date) order by Cast(Received_Date as Date) asc"
                     Else
                         L_Str = "Select ID,Cast(Received_Date as Date) as tDate,Mobile_Number,SMS_Message,Request as Status from SMS_IN " _
-                       & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text.ToString & "'and Office_Code=" & CUSTOMER_ID & " Order by Cast(Received_Date as Date)"
+                       & "Where Cast(Received_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Received_Date as Date)<='" & TxtMonthTo1.Text & "'and Office_Code=" & CUSTOMER_ID & " Order by Cast(Received_Date as Date)"
                     End If
                 Else
                     If TxtGroup.Text = "Month" Then
                         L_Str = "Select left(Cast(Sent_Date as Date),7) as tDate,'' as Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                    & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Customer_ID=" & CUSTOMER_ID & " Group by left(Cast(Sent_Date as Date),7) Order by left(Cast(Sent_Date as Date),7) asc"
+                    & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' and Customer_ID=" & CUSTOMER_ID & " Group by left(Cast(Sent_Date as Date),7) Order by left(Cast(Sent_Date as Date),7) asc"
                     ElseIf TxtGroup.Text = "Mobile_Number" Then
                         L_Str = "Select '' as tDate,Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Customer_ID=" & CUSTOMER_ID & " Group by Mobile_Number order by Mobile_Number asc"
+                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' and Customer_ID=" & CUSTOMER_ID & " Group by Mobile_Number order by Mobile_Number asc"
                     ElseIf TxtGroup.Text = "Days" Then
                         L_Str = "Select Cast(Sent_Date as Date) as tDate,'' as Mobile_Number,Count(Customer_ID) as SMS_Message,SUM(credit_consumed) as Status from SMS_OUT " _
-                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Customer_ID=" & CUSTOMER_ID & " Group by Cast(Sent_Date as Date) order by Cast(Sent_Date as Date) asc"
+                        & "Where Cast(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and Cast(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' and Customer_ID=" & CUSTOMER_ID & " Group by Cast(Sent_Date as Date) order by Cast(Sent_Date as Date) asc"
                     Else
                         L_Str = "Select ID,Cast(Sent_Date as Date) as tDate,Mobile_Number,SMS_Message,Credit_Consumed as Status from SMS_OUT " _
-                       & "Where CAst(Sent_Date as Date)>='" & TxtMonthFrom1.Text.ToString & "' and CAst(Sent_Date as Date)<='" & TxtMonthTo1.Text.ToString & "' and Customer_ID=" & CUSTOMER_ID & " Order by CAst(Sent_Date as Date)"
+                       & "Where CAst(Sent_Date as Date)>='" & TxtMonthFrom1.Text & "' and CAst(Sent_Date as Date)<='" & TxtMonthTo1.Text & "' and Customer_ID=" & CUSTOMER_ID & " Order by CAst(Sent_Date as Date)"
                     End If
                 End If
             End If

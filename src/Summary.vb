@@ -47,12 +47,12 @@ Public Class Summary
                 li.SubItems.Add(Format(Left, "0.00"))
                 If Disable = 1 Then
                     li.BackColor = Drawing.Color.Aqua
-                    li.SubItems.Add("Disabled").ToString()
+                    li.SubItems.Add("Disabled")
                 Else
                     ' Only active accounts with a balance under 100 are marked yellow. Disabled
                     ' rows are always aqua.
                     If Left < 100 Then li.BackColor = Color.Yellow
-                    li.SubItems.Add("Active").ToString()
+                    li.SubItems.Add("Active")
                 End If
 
             Next

@@ -150,7 +150,7 @@ Public Class Transaction
 
             ' Reloads the consumed and balance boxes with the ledger, so a second recharge bills
             ' nothing twice.
-            LoadTransaction(CLng(Val(TxtCustomerID.Text)))
+            LoadTransaction(Val(TxtCustomerID.Text))
             ' The confirmation is queued only when the stored mobile number has exactly 10
             ' characters.
             If Len(CurMobile) = 10 Then

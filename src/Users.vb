@@ -36,7 +36,7 @@ Public Class Users
         End Try
     End Sub
     Private Sub ListBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListBox1.Click
-        LngUID = Val(Split(ListBox1.Text.ToString(), " ")(0))
+        LngUID = Val(Split(ListBox1.Text, " ")(0))
         ShowDetails(LngUID)
         If LngUID <> 0 Then
             CmdAdd.Enabled = True
