@@ -101,10 +101,10 @@ Public Class DailyReports
         Dim Str1, strHead As String : Str1 = ""
 
         For Each item As ListViewItem In LstMember.Items
-            Str1 = Str1 & vbNewLine & item.Text & Chr(9) & item.SubItems(1).Text & Chr(9) & item.SubItems(2).Text & Chr(9) & item.SubItems(3).Text & Chr(9) & item.SubItems(4).Text & Chr(9) & item.SubItems(5).Text
+            Str1 = Str1 & vbNewLine & item.Text & vbTab & item.SubItems(1).Text & vbTab & item.SubItems(2).Text & vbTab & item.SubItems(3).Text & vbTab & item.SubItems(4).Text & vbTab & item.SubItems(5).Text
         Next
 
-        strHead = LstMember.Columns(0).Text & Chr(9) & LstMember.Columns(1).Text & Chr(9) & LstMember.Columns(2).Text & Chr(9) & LstMember.Columns(3).Text & Chr(9) & LstMember.Columns(4).Text & Chr(9) & LstMember.Columns(5).Text
+        strHead = LstMember.Columns(0).Text & vbTab & LstMember.Columns(1).Text & vbTab & LstMember.Columns(2).Text & vbTab & LstMember.Columns(3).Text & vbTab & LstMember.Columns(4).Text & vbTab & LstMember.Columns(5).Text
 
         Clipboard.SetText(strHead & Str1)
         MsgBox("Open Excel and Paste the data.", MsgBoxStyle.Information)

@@ -349,12 +349,12 @@ Public Class SMSService
         Try
             Dim StrData As String = ""
             For a = 0 To Lst.Columns.Count - 1
-                StrData = StrData & IIf(a = 0, "", Chr(9)) & Lst.Columns(a).Text
+                StrData = StrData & IIf(a = 0, "", vbTab) & Lst.Columns(a).Text
             Next
             For Each lvItem As ListViewItem In Lst.Items
                 StrData = StrData & vbCrLf & lvItem.Text
                 For a = 1 To Lst.Columns.Count - 1
-                    StrData = StrData & Chr(9) & Replace(Replace(Replace(lvItem.SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
+                    StrData = StrData & vbTab & Replace(Replace(Replace(lvItem.SubItems(a).Text, vbCrLf, " "), vbCr, " "), vbLf, " ")
                 Next
             Next
             Clipboard.Clear()

@@ -217,7 +217,7 @@ Public Class SMSStatement
                 For a = 1 To LstMember.Columns.Count - 1
                     ' CRLF pairs are replaced before lone CRs and LFs, so a pair becomes one space
                     ' rather than two. This keeps a multi-line message on one pasted line.
-                    L_Row = L_Row & Chr(9) & Replace(Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), Chr(13), " "), Chr(10), " ")
+                    L_Row = L_Row & vbTab & Replace(Replace(Replace(LstMember.Items(i).SubItems(a).Text, vbCrLf, " "), vbCr, " "), vbLf, " ")
                 Next
                 ' The flag stops a line break from going before the first row. With no rows, only
                 ' the title and header lines are copied.
@@ -237,13 +237,13 @@ Public Class SMSStatement
                     flHead = True
                     L_Head = LstMember.Columns(i).Text
                 Else
-                    L_Head = L_Head & Chr(9) & LstMember.Columns(i).Text
+                    L_Head = L_Head & vbTab & LstMember.Columns(i).Text
                 End If
             Next
             Clipboard.Clear()
             ' Layout: a "Statement of" line, a range line, the header, then the rows, all
             ' separated by CRLF.
-            Clipboard.SetText("Statement of:" & Chr(9) & StrSender & vbCrLf & "Reports:" & Chr(9) & TxtMonthFrom1.Text & " to " & TxtMonthTo1.Text & vbCrLf & L_Head & vbCrLf & L_ClipBoard)
+            Clipboard.SetText("Statement of:" & vbTab & StrSender & vbCrLf & "Reports:" & vbTab & TxtMonthFrom1.Text & " to " & TxtMonthTo1.Text & vbCrLf & L_Head & vbCrLf & L_ClipBoard)
 
             MsgBox("Press CTRL+V to paste data.", MsgBoxStyle.Information)
 

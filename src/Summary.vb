@@ -138,14 +138,14 @@ Public Class Summary
 
             If First = False Then
                 First = True
-                Str1 = item.Text & Chr(9) & item.SubItems(1).Text & Chr(9) & item.SubItems(2).Text & Chr(9) & item.SubItems(3).Text & Chr(9) & item.SubItems(4).Text & Chr(9) & item.SubItems(5).Text & Chr(9) & item.SubItems(6).Text
+                Str1 = item.Text & vbTab & item.SubItems(1).Text & vbTab & item.SubItems(2).Text & vbTab & item.SubItems(3).Text & vbTab & item.SubItems(4).Text & vbTab & item.SubItems(5).Text & vbTab & item.SubItems(6).Text
             Else
-                Str1 = Str1 & vbNewLine & item.Text & Chr(9) & item.SubItems(1).Text & Chr(9) & item.SubItems(2).Text & Chr(9) & item.SubItems(3).Text & Chr(9) & item.SubItems(4).Text & Chr(9) & item.SubItems(5).Text & Chr(9) & item.SubItems(6).Text
+                Str1 = Str1 & vbNewLine & item.Text & vbTab & item.SubItems(1).Text & vbTab & item.SubItems(2).Text & vbTab & item.SubItems(3).Text & vbTab & item.SubItems(4).Text & vbTab & item.SubItems(5).Text & vbTab & item.SubItems(6).Text
             End If
 
         Next
 
-        strHead = LstMember.Columns(0).Text & Chr(9) & LstMember.Columns(1).Text & Chr(9) & LstMember.Columns(2).Text & Chr(9) & LstMember.Columns(3).Text & Chr(9) & LstMember.Columns(4).Text & Chr(9) & LstMember.Columns(5).Text & Chr(9) & LstMember.Columns(6).Text
+        strHead = LstMember.Columns(0).Text & vbTab & LstMember.Columns(1).Text & vbTab & LstMember.Columns(2).Text & vbTab & LstMember.Columns(3).Text & vbTab & LstMember.Columns(4).Text & vbTab & LstMember.Columns(5).Text & vbTab & LstMember.Columns(6).Text
 
         Clipboard.SetText(strHead & vbNewLine & Str1)
         MsgBox("Open Excel and Paste the data.", MsgBoxStyle.Information)
