@@ -132,15 +132,15 @@ Public Class KeyPerson
     End Sub
 
     Private Sub LstMember_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles LstMember.Click
-        Dim Ini As ListViewItem
-        Ini = LstMember.SelectedItems(0)
+        Dim Lvi As ListViewItem
+        Lvi = LstMember.SelectedItems(0)
         ' The first column holds SN, and sub-items 1 to 4 must follow the column order that
         ' ShowList adds.
-        LngCode = Val(Ini.Text)
-        TxtMName.Text = Ini.SubItems(1).Text
-        TxtMAddress.Text = Ini.SubItems(2).Text
-        TxtMMobile.Text = Ini.SubItems(3).Text
-        Dim notify As String = Ini.SubItems(4).Text
+        LngCode = Val(Lvi.Text)
+        TxtMName.Text = Lvi.SubItems(1).Text
+        TxtMAddress.Text = Lvi.SubItems(2).Text
+        TxtMMobile.Text = Lvi.SubItems(3).Text
+        Dim notify As String = Lvi.SubItems(4).Text
 
         ' Only a stored value of 1 ticks the box; any other value leaves it clear.
         If Val(notify) = 1 Then
@@ -150,7 +150,7 @@ Public Class KeyPerson
         End If
         CmdMDelete.Enabled = True
         CmdMEdit.Enabled = True
-        Ini = Nothing
+        Lvi = Nothing
     End Sub
 
     Sub ShowList(ByVal StrText As String)

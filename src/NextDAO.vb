@@ -133,23 +133,23 @@ Public Class NextDAO
         Return ParseDbResult(ExecuteDataTable(sql))
     End Function
     Public Function ParseDbResult(ByVal dt As DataTable) As DbResult
-        Dim val As New DbResult
+        Dim result As New DbResult
         Try
             'ErrorCode, Msg, Id, Extra
             If dt Is Nothing Then
-                val.ErrorCode = "1"
-                val.Msg = "Internal error."
+                result.ErrorCode = "1"
+                result.Msg = "Internal error."
             ElseIf dt.Rows.Count = 0 Then
-                val.ErrorCode = "1"
-                val.Msg = "Internal error."
+                result.ErrorCode = "1"
+                result.Msg = "Internal error."
             ElseIf dt.Rows.Count > 0 Then
-                val.ErrorCode = dt.Rows(0)(0).ToString
+                result.ErrorCode = dt.Rows(0)(0).ToString
                 If dt.Columns.Count > 1 Then
-                    val.Msg = dt.Rows(0)(1).ToString
+                    result.Msg = dt.Rows(0)(1).ToString
                     If dt.Columns.Count > 2 Then
-                        val.Id = dt.Rows(0)(2).ToString
+                        result.Id = dt.Rows(0)(2).ToString
                         If dt.Columns.Count > 3 Then
-                            val.Extra = dt.Rows(0)(3).ToString
+                            result.Extra = dt.Rows(0)(3).ToString
                         End If
                     End If
                 End If
@@ -157,7 +157,7 @@ Public Class NextDAO
         Catch ex As Exception
             CriticalMsg = ex.Message
         End Try
-        Return val
+        Return result
     End Function
 
     Public Function FilterQuote(ByVal str As String) As String
@@ -207,7 +207,7 @@ Public Class NextDAO
     End Function
 
     Public Function ExecuteAsBatch(ByVal strSqls As List(Of String)) As DbResult
-        Dim val As New DbResult
+        Dim result As New DbResult
 
         Dim str As String = ""
         Dim tran As OleDbTransaction = Nothing
@@ -228,9 +228,9 @@ Public Class NextDAO
             Next
 
             tran.Commit()
-            val.ErrorCode = "0"
-            val.Msg = "Update completed successfully."
-            Return val
+            result.ErrorCode = "0"
+            result.Msg = "Update completed successfully."
+            Return result
         Catch ex As Exception
 
             CriticalMsg = ex.Message
@@ -240,9 +240,9 @@ Public Class NextDAO
 
             End Try
 
-            val.ErrorCode = "1"
-            val.Msg = ex.Message
-            Return val
+            result.ErrorCode = "1"
+            result.Msg = ex.Message
+            Return result
         Finally
             Me.CloseConnection()
         End Try
@@ -308,11 +308,11 @@ Public Class NextDAO
         Dim flag As Boolean = True
 
         For Each a As FieldValue In args
-            Dim val As String = FilterString(a.Value)
-            If val.ToUpper.Equals("NULL") Then
+            Dim value As String = FilterString(a.Value)
+            If value.ToUpper.Equals("NULL") Then
             Else
                 sb.Append(IIf(flag, "", ",") & "[" & a.Name & "]")
-                sb1.Append(IIf(flag, "", ",") & val)
+                sb1.Append(IIf(flag, "", ",") & value)
                 flag = False
             End If
         Next
@@ -329,11 +329,11 @@ Public Class NextDAO
 
         Dim flag As Boolean = True
         For Each a As FieldValue In args
-            Dim val As String = a.Value
-            If val Is Nothing OrElse val.ToUpper.Equals("NULL") Then
+            Dim value As String = a.Value
+            If value Is Nothing OrElse value.ToUpper.Equals("NULL") Then
             Else
                 sb.Append(IIf(flag, "", ",") & "[" & a.Name & "]")
-                sb1.Append(IIf(flag, "", ",") & val)
+                sb1.Append(IIf(flag, "", ",") & value)
                 flag = False
             End If
         Next
